@@ -104,4 +104,17 @@ Module modDefinitions
         SidLicenseFile = 4
     End Enum
 
+    Public Enum enEdition
+        Standard = 0
+        Pro = 1
+    End Enum
+
+    ''' <summary>
+    ''' Excel ColorIndex values for marking cells.
+    ''' </summary>
+    Public Enum VbColors
+        Red = 3
+        Yellow = 6
+    End Enum
+
 End Module
