@@ -28,7 +28,9 @@ Friend Module Modal
     End Function
 
     Function AllText(c As Control) As String
-        Return c.Text & vbLf & String.Join(vbLf, c.Controls.Cast(Of Control)().Select(Function(x) AllText(x)))
+        ' Mono's message box draws its text itself and keeps it in a private field.
+        Dim message = c.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return c.Text & vbLf & If(message?.GetValue(c), "") & vbLf & String.Join(vbLf, c.Controls.Cast(Of Control)().Select(Function(x) AllText(x)))
     End Function
 
     Function Find(Of T As Control)(f As Control, name As String) As T

@@ -33,6 +33,13 @@ Public Class RibbonTests
     End Sub
 
     <Fact>
+    Sub StartJob_WithoutWorkbook_ShowsTheMessage()
+        Dim addIn As New ThisAddIn(New Microsoft.Office.Interop.Excel.Application)
+        Dim texts = Modal.Run(Sub() Workbook.Ribbon().StartCheckEmail(New Workbook.RibbonControl))
+        Assert.Contains(Serienmail_Excel.My.Resources.RibbonStrings.MessageNoWorkbooks, texts.Single())
+    End Sub
+
+    <Fact>
     Sub StartInfo_ShowsTheVersion()
         Workbook.Start("Name")
         Dim texts = Modal.Run(Sub() Workbook.Ribbon().StartInfo(New Workbook.RibbonControl))
