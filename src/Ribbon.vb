@@ -482,6 +482,7 @@ Public Class Ribbon
     Private Sub OpenFormGeneratePasswords()
         Dim frm As New frmGeneratePasswords
         With frm
+            .IsDemoversion = pLicenseState = enLicenseState.Demo
             .ShowDialog()
         End With
     End Sub
