@@ -267,7 +267,7 @@ Public Class frmFormulaAttachment
         Dim strErrorMessageDefaultFolderSelect As String = My.Resources.frmFormulaAttachmentStrings.MessageDefaultFolder
         Dim strErrorMessageExtension As String = My.Resources.frmFormulaAttachmentStrings.MessageExtension
         Dim strErrorMessageConcatenateColumnLetter As String = My.Resources.frmFormulaAttachmentStrings.MessageErrorFormulaColumnLetters
-        Dim strErrorMessageConcatenateColumn As String = My.Resources.frmFormulaAttachmentStrings.MessageErrorFormulaColumnLetters
+        Dim strErrorMessageConcatenateColumn As String = My.Resources.frmFormulaAttachmentStrings.MessageFormulaColumnLetters
         Dim strErrorMessageFilenameColumnLetter As String = My.Resources.frmFormulaAttachmentStrings.MessageErrorFilenameColumnLetters
         Dim strErrorMessageFilenameColumn As String = My.Resources.frmFormulaAttachmentStrings.MessageFilenameColumnLetters
         Dim strErrorMessageSameColumnFolderFormula As String = My.Resources.frmFormulaAttachmentStrings.MessageIdenticalColumnsFolderFormula
