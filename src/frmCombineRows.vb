@@ -413,9 +413,11 @@ Public Class frmCombineRows
 
             .Columns(FieldNameOnlyFirstValueOfGroup).HeaderText = _ColumnNameOnlyFirstValueOfGroup
             .Columns(FieldNameOnlyFirstValueOfGroup).Width = 110
+            .Columns(FieldNameOnlyFirstValueOfGroup).ReadOnly = False
 
             .Columns(FieldNameAllValuesOfGroup).HeaderText = _ColumnNameAllValuesOfGroup
             .Columns(FieldNameAllValuesOfGroup).Width = 80
+            .Columns(FieldNameAllValuesOfGroup).ReadOnly = False
 
             ' WindowText is a system color name. PrepareSelectedColumnInDatagridView then
             ' overrides the caption color per row with black or gray.
