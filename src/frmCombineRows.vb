@@ -413,9 +413,11 @@ Public Class frmCombineRows
 
             .Columns(FieldNameOnlyFirstValueOfGroup).HeaderText = _ColumnNameOnlyFirstValueOfGroup
             .Columns(FieldNameOnlyFirstValueOfGroup).Width = 110
+            .Columns(FieldNameOnlyFirstValueOfGroup).ReadOnly = False
 
             .Columns(FieldNameAllValuesOfGroup).HeaderText = _ColumnNameAllValuesOfGroup
             .Columns(FieldNameAllValuesOfGroup).Width = 80
+            .Columns(FieldNameAllValuesOfGroup).ReadOnly = False
 
             ' WindowText is a system color name. PrepareSelectedColumnInDatagridView then
             ' overrides the caption color per row with black or gray.
@@ -920,14 +922,14 @@ Public Class frmCombineRows
 
     ''' <summary>
     ''' Returns the position of the first cell in row 1 of values that equals ColumnName exactly
-    ''' (case-sensitive), or 0 when none matches. Only positions 1 up to the number of grid entries
+    ''' (case-sensitive), or 0 when none matches. All positions of the caption row
     ''' are searched.
     ''' </summary>
     Private Function GetColumnIndexByColumnName(values As Object, ColumnName As String) As Integer
         Dim colIndex As Integer
         Dim countColumns As Integer
 
-        countColumns = _ColumnsForCombiningRows.Count
+        countColumns = values.GetUpperBound(1)
         For i = 1 To countColumns
             If String.Compare(values(1, i), ColumnName) = 0 Then
                 colIndex = i
