@@ -17,8 +17,7 @@ Public Class clsPdfProtection
     Public Property FilenamesWithPasswords As List(Of clsPdfFile)
     Public Property IsLicensedVersion As Boolean
     ''' <summary>
-    ''' This class never creates this list, so the caller must assign one before
-    ''' EncryptFilesWithPassword runs with IsCopyMode, because CopyFile adds to it.
+    ''' EncryptFilesWithPassword creates this list anew; CopyFile adds the files it could not copy.
     ''' </summary>
     Public Property FilesNotCopied As List(Of String)
     Public Property FilesNotPrinted As List(Of String)
@@ -170,6 +169,7 @@ Public Class clsPdfProtection
     Public Sub EncryptFilesWithPassword()
         _FilesNotEncrypted = New List(Of String)
         _FilesWithPasswordErrors = New List(Of clsPdfFileError)
+        _FilesNotCopied = New List(Of String)
 
         For Each objPdfFileWithPassword In _FilenamesWithPasswords
             Try

@@ -708,6 +708,7 @@ Public Class frmProtectFiles
             _CountErrorsEncryptingFile = objEncrypt.CountErrorsEncryptingFile
             _CountErrorsFilesAlreadyEncrypted = objEncrypt.CountErrorsFilesAlreadyEncrypted
             _CountCopiedFiles = objEncrypt.CountCopiedFiles
+            _CountErrorsCopyingFile = objEncrypt.CountErrorsCopyingFile
             _CountErrorsFilenameTooLong = objEncrypt.CountErrorsFilenameTooLong
 
             objEncrypt = Nothing
