@@ -118,6 +118,7 @@ Public Class HostProgram
         For c As Integer = 1 To cols + 1
             _grid.Columns(c - 1).HeaderText = ColumnLetter(c)
             _grid.Columns(c - 1).SortMode = DataGridViewColumnSortMode.NotSortable
+            _grid.Columns(c - 1).Width = CInt(active.Cells(1, c).ColumnWidth * 8) + 10
         Next
         For r As Integer = 1 To rows + 1
             _grid.Rows.Add()

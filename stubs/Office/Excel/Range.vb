@@ -49,12 +49,6 @@ Namespace Microsoft.Office.Interop.Excel
             Return CellAt(R1, C1)
         End Function
 
-        Public ReadOnly Property Worksheet As Worksheet
-            Get
-                Return Sheet
-            End Get
-        End Property
-
         Public ReadOnly Property Row As Integer
             Get
                 Return R1
@@ -145,12 +139,6 @@ Namespace Microsoft.Office.Interop.Excel
                     Next
                 Next
             End Set
-        End Property
-
-        Public ReadOnly Property HasFormula As Boolean
-            Get
-                Return First().HasFormula
-            End Get
         End Property
 
         Private Function Grid(f As Func(Of Cell, Object)) As Object
@@ -332,17 +320,6 @@ Namespace Microsoft.Office.Interop.Excel
             Sheet.Activate()
             Sheet.Selection = Cells
             Sheet.ActiveCell = At(R1, C1)
-        End Sub
-
-        ''' <summary>Inside the selection only moves the active cell, otherwise selects the range.</summary>
-        Public Sub Activate()
-            Dim s = Sheet.Selection
-            If R1 = R2 AndAlso C1 = C2 AndAlso R1 >= s.R1 AndAlso R1 <= s.R2 AndAlso C1 >= s.C1 AndAlso C1 <= s.C2 Then
-                Sheet.Activate()
-                Sheet.ActiveCell = At(R1, C1)
-            Else
-                [Select]()
-            End If
         End Sub
     End Class
 
