@@ -53,10 +53,10 @@ Public Class CheckTests
         Assert.Equal("Doppelte E-Mail-Adressen|anna@example.de", String.Join("|", CType(sheets(3).Range("A1:A2").Value, Object(,)).Cast(Of Object)))
     End Sub
 
-    ''' <summary>The message a MessageBox opened by the action shows (Mono keeps it in msgbox_text).</summary>
+    ''' <summary>The message a MessageBox opened by the action shows.</summary>
     Private Shared Function MessageOf(action As Action) As String
         Dim text As String = ""
-        Modal.Run(action, Sub(f) text &= CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)))
+        Modal.Run(action, Sub(f) text &= Modal.Message(f))
         Return text
     End Function
 

@@ -77,8 +77,8 @@ Public Class FileAndPasswordTests
                       Modal.Find(Of TextBox)(f, "tboPasswordColumn").Text = "B2"
                       texts.AddRange(Modal.Run(Sub() Modal.Find(Of Button)(f, "btnOK").PerformClick()))
                   End Sub)
-        Assert.Contains(Serienmail_Excel.My.Resources.frmGeneratePasswordsStrings.MessagePasswordColumn, texts(1))
-        Assert.Contains(Serienmail_Excel.My.Resources.frmGeneratePasswordsStrings.MessagePasswordColumnLetters, texts(3))
+        Assert.Contains(Serienmail_Excel.My.Resources.frmGeneratePasswordsStrings.MessagePasswordColumn, texts(0))
+        Assert.Contains(Serienmail_Excel.My.Resources.frmGeneratePasswordsStrings.MessagePasswordColumnLetters, texts(1))
     End Sub
 
 End Class

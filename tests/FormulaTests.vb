@@ -44,11 +44,11 @@ Public Class FormulaTests
         Assert.Equal(frmFormulaSalutationStrings.MessageFormula, salutation)
     End Sub
 
-    ''' <summary>Clicks the button and gives the text of the message box it opens (Mono keeps it in a private field).</summary>
+    ''' <summary>Clicks the button and gives the text of the message box it opens.</summary>
     Private Function Message(button As Button) As String
         Dim text As String = Nothing
         Modal.Run(Sub() button.PerformClick(),
-                  Sub(m) text = If(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(m), text))
+                  Sub(m) text = If(Modal.Message(m), text))
         Return text
     End Function
 
