@@ -28,8 +28,8 @@ Namespace Microsoft.Office.Core
     End Enum
 
     ''' <summary>
-    ''' Excel's file dialog: Show opens an open-file or folder dialog and keeps the chosen paths in
-    ''' SelectedItems; it returns -1 for OK and 0 for cancel, as Excel does.
+    ''' Excel's file dialog: Show opens an open-file or folder dialog (in the current folder, as Excel
+    ''' does) and keeps the chosen paths in SelectedItems; it returns -1 for OK and 0 for cancel.
     ''' </summary>
     Public Class FileDialog
         Public Property Title As String
@@ -49,7 +49,7 @@ Namespace Microsoft.Office.Core
                     If dlg.ShowDialog() = System.Windows.Forms.DialogResult.OK Then SelectedItems.Add(dlg.SelectedPath)
                 End Using
             Else
-                Using dlg As New System.Windows.Forms.OpenFileDialog With {.Title = Title, .Multiselect = AllowMultiSelect}
+                Using dlg As New System.Windows.Forms.OpenFileDialog With {.Title = Title, .Multiselect = AllowMultiSelect, .InitialDirectory = CurDir()}
                     If dlg.ShowDialog() = System.Windows.Forms.DialogResult.OK Then SelectedItems.AddRange(dlg.FileNames)
                 End Using
             End If
