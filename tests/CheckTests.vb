@@ -53,23 +53,16 @@ Public Class CheckTests
         Assert.Equal("Doppelte E-Mail-Adressen|anna@example.de", String.Join("|", CType(sheets(3).Range("A1:A2").Value, Object(,)).Cast(Of Object)))
     End Sub
 
-    ''' <summary>The message a MessageBox opened by the action shows.</summary>
-    Private Shared Function MessageOf(action As Action) As String
-        Dim text As String = ""
-        Modal.Run(action, Sub(f) text &= Modal.Message(f))
-        Return text
-    End Function
-
     <Fact>
     Sub EmptyFieldOnOK_GivesTheCodesOwnMessage()
         Workbook.Start("Name;E-Mail", "Anna;anna@example.de")
         Assert.Equal("Geben Sie zunächst die Spalte an, in der die E-Mail-Adressen stehen.",
-                     MessageOf(Sub()
+                     Modal.MessageOf(Sub()
                                    Dim f As New Serienmail_Excel.frmCheckEmail
                                    f.Show() : f.tboSpalte.Text = "" : f.btnOK.PerformClick()
                                End Sub))
         Assert.Equal("Geben Sie zunächst die Zeile an, in die Überschriften stehen.",
-                     MessageOf(Sub()
+                     Modal.MessageOf(Sub()
                                    Dim f As New Serienmail_Excel.frmCheckCaptions
                                    f.Show() : f.tboZeile.Text = "" : f.btnOK.PerformClick()
                                End Sub))

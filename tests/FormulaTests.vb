@@ -37,19 +37,11 @@ Public Class FormulaTests
         Workbook.Start("Ordner;Dateiname;Anrede;Nachname", "C:\Daten;Rechnung1;Frau;Muster")
         Dim attachment, salutation As String
         Modal.Run(Sub() Workbook.Ribbon().StartBuildFormulaAttachment(New Workbook.RibbonControl),
-                  Sub(f) attachment = Message(Modal.Find(Of Button)(f, "btnOK")))
+                  Sub(f) attachment = Modal.MessageOf(AddressOf Modal.Find(Of Button)(f, "btnOK").PerformClick))
         Modal.Run(Sub() Workbook.Ribbon().StartBuildFormulaSalutation(New Workbook.RibbonControl),
-                  Sub(f) salutation = Message(Modal.Find(Of Button)(f, "btnCreate")))
+                  Sub(f) salutation = Modal.MessageOf(AddressOf Modal.Find(Of Button)(f, "btnCreate").PerformClick))
         Assert.Equal(frmFormulaAttachmentStrings.MessageFormulaColumnLetters, attachment)
         Assert.Equal(frmFormulaSalutationStrings.MessageFormula, salutation)
     End Sub
-
-    ''' <summary>Clicks the button and gives the text of the message box it opens.</summary>
-    Private Function Message(button As Button) As String
-        Dim text As String = Nothing
-        Modal.Run(Sub() button.PerformClick(),
-                  Sub(m) text = If(Modal.Message(m), text))
-        Return text
-    End Function
 
 End Class

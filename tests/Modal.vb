@@ -42,6 +42,13 @@ Friend Module Modal
         Return CStr(c.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(c))
     End Function
 
+    ''' <summary>The message of the message box the action opens.</summary>
+    Function MessageOf(action As Action) As String
+        Dim text As String = ""
+        Run(action, Sub(f) text &= Message(f))
+        Return text
+    End Function
+
     Function Find(Of T As Control)(f As Control, name As String) As T
         Return CType(f.Controls.Find(name, True).First(), T)
     End Function

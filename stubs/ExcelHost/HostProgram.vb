@@ -116,7 +116,7 @@ Public Class HostProgram
         _grid.Rows.Clear()
         _grid.ColumnCount = cols + 1
         For c As Integer = 1 To cols + 1
-            _grid.Columns(c - 1).HeaderText = ColumnLetter(c)
+            _grid.Columns(c - 1).HeaderText = CStr(active.Cells(1, c).Address(False, False)).TrimEnd("1"c)
             _grid.Columns(c - 1).SortMode = DataGridViewColumnSortMode.NotSortable
             _grid.Columns(c - 1).Width = CInt(active.Cells(1, c).ColumnWidth * 8) + 10
         Next
@@ -148,15 +148,6 @@ Public Class HostProgram
     ''' <summary>Excel keeps colours as integers with red in the low byte.</summary>
     Private Shared Function ExcelColor(value As Integer) As Color
         Return Color.FromArgb(value And 255, (value >> 8) And 255, (value >> 16) And 255)
-    End Function
-
-    Private Shared Function ColumnLetter(column As Integer) As String
-        Dim result As String = ""
-        While column > 0
-            result = Chr(65 + (column - 1) Mod 26) & result
-            column = (column - 1) \ 26
-        End While
-        Return result
     End Function
 
     Private Sub SheetSelected(sender As Object, e As EventArgs)
