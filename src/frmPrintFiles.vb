@@ -438,7 +438,7 @@ Public Class frmPrintFiles
         End If
 
         If _CountErrorsFilePassword > 0 Then
-            _sbMessage.AppendLine(String.Format(_MessageCountErrorsPrintingFile, _CountErrorsFilePassword))
+            _sbMessage.AppendLine(String.Format(_MessageCountErrorsMissingPasswords, _CountErrorsFilePassword))
 
         End If
 

@@ -77,9 +77,13 @@ Public Class PdfFilesTests
     End Sub
 
     <Fact>
-    Sub StartPrintFiles_LogsTheMissingAndTheEncryptedFile_AndPrintsOrLogsThePlainOne()
+    Sub StartPrintFiles_LogsTheMissingAndTheEncryptedFile_AndPrintsThePlainOne()
         Dim app = Start(True)
         app.ActiveSheet.Range("A2:A4").Select()
+        ' The printer's stand-in (stubs/printer/start) writes each print job into ~/PDF.
+        Dim output = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        IO.Directory.CreateDirectory(output)
+        Dim before = IO.Directory.GetFiles(output).Length
         Dim notes As String = Nothing
         Modal.Run(Sub() Workbook.Ribbon().StartPrintFiles(New Workbook.RibbonControl),
             Sub(f)
@@ -94,9 +98,14 @@ Public Class PdfFilesTests
         Assert.Contains(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountPdfFiles, 2), notes)
         Assert.Contains(P("c") & "|" & Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageErrorFileNotAvailable, log)
         Assert.Contains(P("a") & "|" & Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageErrorFileNoPassword, log)
-        ' Without a printer (Mono here) the plain file is logged as not printed.
-        Assert.True(notes.Contains(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountPrintedFile, 1)) OrElse
-                    log.Contains(P("b") & "|" & Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageErrorFileNotPrinted), notes)
+        Assert.Contains(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountErrorsMissingPasswords, 1), notes)
+        Assert.Contains(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountPrintedFile, 1), notes)
+        Assert.DoesNotContain(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountErrorsPrintingFile, ""), notes)
+        Dim waited = Stopwatch.StartNew()
+        Do While IO.Directory.GetFiles(output).Length = before AndAlso waited.Elapsed.TotalSeconds < 60
+            Threading.Thread.Sleep(200)
+        Loop
+        Assert.Equal(before + 1, IO.Directory.GetFiles(output).Length)
     End Sub
 
     <Fact>
@@ -111,6 +120,7 @@ Public Class PdfFilesTests
             End Sub)
         Assert.StartsWith(Serienmail_Excel.My.Resources.frmPrintFilesStrings.OpenPdfFiles, texts(0))
         Assert.Contains(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountPdfFiles, 2), notes)
+        Assert.DoesNotContain(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountErrorsPrintingFile, ""), notes)
         ' Without a program for PDF files (Mono here) both count as not opened.
         Assert.True(notes.Contains(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountOpenedFile, 2)) OrElse
                     notes.Contains(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountErrorsOpeningFile, 2)), notes)
