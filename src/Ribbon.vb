@@ -469,6 +469,7 @@ Public Class Ribbon
         Dim frm As New frmCheckCaptions
         With frm
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -476,6 +477,7 @@ Public Class Ribbon
         Dim frm As New frmCheckFiles
         With frm
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -484,6 +486,7 @@ Public Class Ribbon
         With frm
             .IsDemoversion = pLicenseState = enLicenseState.Demo
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -496,6 +499,7 @@ Public Class Ribbon
         With frm
             .IsLicensedVersion = pLicenseState = enLicenseState.Valid
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -507,6 +511,7 @@ Public Class Ribbon
             .IsLicensedVersion = pLicenseState = enLicenseState.Valid And pEditionType = 1
             .Mode = Mode
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -514,6 +519,7 @@ Public Class Ribbon
         Dim frm As New frmCheckEmail
         With frm
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -521,6 +527,7 @@ Public Class Ribbon
         Dim frm As New frmFormulaAttachment
         With frm
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -528,6 +535,7 @@ Public Class Ribbon
         Dim frm As New frmFormulaSalutation
         With frm
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -537,6 +545,7 @@ Public Class Ribbon
             ' As with protecting files, any valid licence counts here, without an edition check.
             .IsLicensedVersion = pLicenseState = enLicenseState.Valid
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 

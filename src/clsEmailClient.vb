@@ -21,7 +21,7 @@ Public Class clsEmailClient
     End Property
 
     Sub CreateEmail()
-        Dim strMailToHyperlink = String.Format("mailto:{0}?Subject={1}", Me.EmailAddress, Me.Subject)
+        Dim strMailToHyperlink = String.Format("mailto:{0}?Subject={1}", Me.EmailAddress, Uri.EscapeDataString(Me.Subject))
 
         Try
             clsFunctions.FollowHyperlink(strMailToHyperlink)

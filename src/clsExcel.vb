@@ -561,11 +561,11 @@ Public Class clsExcel
                                                 ' row, and it is stored as Password below.
                                                 Filename = CType(_ws.Cells(cell.Row, _ColumnNumberPassword).Value, String)
                                             End If
-                                            ' Filename stores the raw cell value, while the checks
-                                            ' above used the trimmed text.
-                                            Returnvalue.Add(New clsPdfFile() With {.Filename = CType(cell.Value, String), .Password = Filename, .MasterPassword = Password})
+                                            ' Filename stores the trimmed text that the checks above
+                                            ' used.
+                                            Returnvalue.Add(New clsPdfFile() With {.Filename = cell.Value.ToString.Trim, .Password = Filename, .MasterPassword = Password})
                                         Else
-                                            Returnvalue.Add(New clsPdfFile() With {.Filename = CType(cell.Value, String), .Password = Nothing, .MasterPassword = Nothing})
+                                            Returnvalue.Add(New clsPdfFile() With {.Filename = cell.Value.ToString.Trim, .Password = Nothing, .MasterPassword = Nothing})
                                         End If
                                     Else
                                         If _FilesNotAvailable Is Nothing Then _FilesNotAvailable = New List(Of String)
@@ -706,7 +706,7 @@ Public Class clsExcel
         Dim CountColumns As Integer
         If _ws IsNot Nothing Then
             CountColumns = _ws.Columns.Count
-            If ColumnNumber < CountColumns Then
+            If ColumnNumber <= CountColumns Then
                 Return _ws.Cells(_ws.Rows.Count, ColumnNumber).End(Excel.XlDirection.xlUp).Row
             Else
                 Return CountColumns

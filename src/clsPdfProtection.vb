@@ -172,6 +172,7 @@ Public Class clsPdfProtection
         _FilesNotCopied = New List(Of String)
 
         For Each objPdfFileWithPassword In _FilenamesWithPasswords
+            Dim pdfDoc As PdfLoadedDocument = Nothing
             Try
                 Dim copied As Boolean = True
                 ' IsPdfFileEncrypted returns True for any file that fails to open without a
@@ -184,7 +185,7 @@ Public Class clsPdfProtection
                     If copied Then
                         Dim iError As Integer = CheckPasswords(objPdfFileWithPassword)
                         If iError = 0 Then
-                            Dim pdfDoc = New PdfLoadedDocument(objPdfFileWithPassword.Filename)
+                            pdfDoc = New PdfLoadedDocument(objPdfFileWithPassword.Filename)
                             Dim pdfSecurity As PdfSecurity = pdfDoc.Security
                             pdfSecurity.KeySize = PdfEncryptionKeySize.Key256Bit
                             pdfSecurity.Algorithm = PdfEncryptionAlgorithm.AES
@@ -217,6 +218,7 @@ Public Class clsPdfProtection
             Catch ex As Exception
                 ' If the exception came after CopyFile succeeded, the unencrypted copy stays in
                 ' the subdirectory.
+                If pdfDoc IsNot Nothing Then pdfDoc.Close(True)
                 _FilesNotEncrypted.Add(objPdfFileWithPassword.Filename)
                 _CountErrorsEncryptingFile += 1
             End Try
@@ -254,10 +256,10 @@ Public Class clsPdfProtection
     ''' </summary>
     Public Sub DecryptFiles()
         For Each objPdfFileWithPassword In _FilenamesWithPasswords
+            Dim pdfDoc As PdfLoadedDocument = Nothing
             Try
                 Dim blnIsPdfFileEncrypted As Boolean = IsPdfFileEncrypted(objPdfFileWithPassword.Filename)
                 If blnIsPdfFileEncrypted Then
-                    Dim pdfDoc As PdfLoadedDocument
                     pdfDoc = New PdfLoadedDocument(objPdfFileWithPassword.Filename, _
                                                    objPdfFileWithPassword.Password)
                     Dim pdfSecurity As PdfSecurity = pdfDoc.Security
@@ -277,6 +279,7 @@ Public Class clsPdfProtection
             Catch ex As Exception
                 ' Every exception counts as an encrypting error; an exception with the one HResult
                 ' matched here is also counted as already encrypted.
+                If pdfDoc IsNot Nothing Then pdfDoc.Close(True)
                 Select Case ex.HResult
                     Case -2146233088
                         _CountErrorsFilesAlreadyEncrypted += 1
@@ -333,6 +336,7 @@ Public Class clsPdfProtection
                                 loadDocument = False
                             End If
                             If loadDocument = False Then
+                                pdfDocument.Dispose()
                                 _CountFilesPrintingNotAllowed += 1
                                 _FilesPrintingNotAllowed.Add( _
                                          New clsPdfFileError() With {.PdfFilename = objPdfFileWithPassword.Filename,
@@ -350,8 +354,8 @@ Public Class clsPdfProtection
                     pd.AllowCurrentPage = True
                     pd.Document = pdfDocument.PrintDocument
                     pd.Document.Print()
-                    ' The view is disposed only after a successful print; a new one is created for
-                    ' each file that loads.
+                    ' The view is disposed after printing, when printing is not allowed and when an
+                    ' error occurs; a new one is created for each file that loads.
                     pdfDocument.Dispose()
                     _CountPrintedFiles += 1
                 End If
@@ -359,6 +363,7 @@ Public Class clsPdfProtection
                 ' The HResult decides how a failure is reported. The two matched codes become
                 ' password errors 1 and 4 in FilesWithPasswordErrors; every other failure goes to
                 ' FilesNotPrinted.
+                If pdfDocument IsNot Nothing Then pdfDocument.Dispose()
                 Select Case ex.HResult
                     Case -2147467261 'If Cancel is pressed
                         _FilesWithPasswordErrors.Add(New clsPdfFileError() With {.PdfFilename = objPdfFileWithPassword.Filename,
@@ -476,6 +481,7 @@ Public Class clsPdfProtection
         Dim boolEncrypted As Boolean
         Try
             Dim document As New PdfLoadedDocument(FilenamePdf)
+            document.Close(True)
 
         Catch ex As Syncfusion.Pdf.PdfDocumentException
             boolEncrypted = True

@@ -21,7 +21,7 @@ Public Class clsRegistry
         Try
             regKey = Registry.CurrentUser.OpenSubKey(name:=SubKeyName)
             If regKey IsNot Nothing Then
-                Value = regKey.GetValue(key).ToString()
+                Value = regKey.GetValue(key)?.ToString()
                 If Value Is Nothing Then
                     Value = String.Empty
                 End If
@@ -87,7 +87,7 @@ Public Class clsRegistry
             Dim dltKey As RegistryKey = Registry.CurrentUser.OpenSubKey(_SubKey, True)
 
             If Not dltKey Is Nothing Then
-                dltKey.DeleteValue(key)
+                dltKey.DeleteValue(key, False)
                 dltKey.Close()
             End If
         Catch ex As Exception
@@ -128,6 +128,8 @@ Public Class clsRegistry
             Throw New Exception
         Catch ex As Exception
             Throw New Exception
+        Finally
+            If regkey IsNot Nothing Then regkey.Close()
         End Try
 
         Return success

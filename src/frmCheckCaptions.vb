@@ -515,9 +515,9 @@ Public Class frmCheckCaptions
 
             If .TextLength > 0 Then
 
-                ' Zero is accepted because only values below 0 fail; for example "12" and "0"
-                ' pass, while "-3" and "abc" fail.
-                If Not Integer.TryParse(.Text, InputValue) OrElse InputValue < 0 Then
+                ' Only positive numbers pass; for example "12" passes, while "0", "-3" and "abc"
+                ' fail.
+                If Not Integer.TryParse(.Text, InputValue) OrElse InputValue < 1 Then
                     TextboxValidated = False
                 End If
 

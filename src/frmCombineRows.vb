@@ -408,7 +408,7 @@ Public Class frmCombineRows
             .Columns("ColumnName").HeaderText = _ColumnNameColumn
             .Columns("ColumnName").Width = 220
             ' Captions cannot be edited, because GetColumnIndexOnlyFirstValues and
-            ' GetColumnIndexCombineValues find the source column by the text of cell 1.
+            ' GetColumnIndexCombineValues take the column name from the text of cell 1.
             .Columns("ColumnName").ReadOnly = True
 
             .Columns(FieldNameOnlyFirstValueOfGroup).HeaderText = _ColumnNameOnlyFirstValueOfGroup
@@ -756,9 +756,9 @@ Public Class frmCombineRows
 
         columnModelSource = CType(cboColumnCaption.SelectedItem, ColumnsForCombiningRowsModel)
         dictEntry.ColumnName = columnModelSource.ColumnName
-        ' The source index is looked up by caption in the header row of values. Destination 1
+        ' The source index is the entry's position in the header row of values. Destination 1
         ' makes the grouping value the first output column.
-        dictEntry.ColumnIndexSource = GetColumnIndexByColumnName(values, columnModelSource.ColumnName)
+        dictEntry.ColumnIndexSource = columnModelSource.Id
         dictEntry.ColumnIndexDestination = 1
 
         Return dictEntry
@@ -785,7 +785,7 @@ Public Class frmCombineRows
                 _counterColumnIndexDestination += 1
 
                 'Column-Index des Sourcefeldes ermitteln:
-                columnindexSource = GetColumnIndexByColumnName(values, row.Cells(1).Value.ToString())
+                columnindexSource = CInt(row.Cells(0).Value)
 
                 dictEntry = New ColumnIndexModel With {.ColumnName = row.Cells(1).Value.ToString(),
                                                         .ColumnIndexSource = columnindexSource,
@@ -818,7 +818,7 @@ Public Class frmCombineRows
                 _counterColumnIndexDestination += 1
 
                 'Column-Index des Sourcefeldes ermitteln:
-                columnindexSource = GetColumnIndexByColumnName(values, row.Cells(1).Value.ToString())
+                columnindexSource = CInt(row.Cells(0).Value)
 
                 dictEntry = New ColumnIndexModel With {.ColumnName = row.Cells(1).Value.ToString(),
                                                         .ColumnIndexSource = columnindexSource,

@@ -387,6 +387,14 @@ Public Class frmPrintFiles
         _CountErrorsOpeningFile = 0
         _CountOpenedFiles = 0
         _CountErrorsMissingPasswords = 0
+        _CountErrorsFilePassword = 0
+        _CountFilesPrintingNotAllowed = 0
+        _CountMissingFiles = 0
+        _FilesNotAvailable = Nothing
+        _FilesNotPrinted = Nothing
+        _FilesNotOpened = Nothing
+        _FilesWithPasswordErrors = Nothing
+        _FilesPrintingNotAllowed = Nothing
 
         _sbMessage = New Text.StringBuilder
 

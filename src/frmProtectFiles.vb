@@ -550,6 +550,9 @@ Public Class frmProtectFiles
         _CountCopiedFiles = 0
         _CountErrorsMissingPasswords = 0
         _CountErrorsFilesAlreadyEncrypted = 0
+        _FilesNotEncrypted = Nothing
+        _FilesNotCopied = Nothing
+        _FilesWithPasswordErrors = Nothing
 
         _sbMessage = New StringBuilder
         tboNotes.Text = Nothing
@@ -593,6 +596,8 @@ Public Class frmProtectFiles
         If _CountErrorsEncryptingFile > 0 Then _sbMessage.AppendLine(String.Format(_MessageCountErrorsEncryptingFile, _CountErrorsEncryptingFile))
 
         If _CountErrorsFilesAlreadyEncrypted > 0 Then _sbMessage.AppendLine(String.Format(_MessageCountErrorsFilesAlreadyEncrypted, _CountErrorsFilesAlreadyEncrypted))
+
+        If _CountErrorsMissingPasswords > 0 Then _sbMessage.AppendLine(String.Format(_MessageCountErrorsMissingPasswords, _CountErrorsMissingPasswords))
 
         If FilepathsWasValidated Then
             _sbMessage.AppendLine(String.Format(_MessageCountCopiedFiles, _CountCopiedFiles))
@@ -654,8 +659,6 @@ Public Class frmProtectFiles
             _sbMessage.AppendLine(String.Format(_MessageCountMissingFiles, obj.CountMissingFiles))
             _sbMessage.AppendLine(String.Format(_MessageCountEmptyCells, obj.CountEmptyCells))
             _sbMessage.AppendLine(String.Format(_MessageCountExcludedCells, obj.CountExcludedCells))
-
-            If _CountErrorsMissingPasswords > 0 Then _sbMessage.AppendLine(String.Format(_MessageCountExcludedCells, _CountErrorsMissingPasswords))
 
             obj = Nothing
         Catch ex As Exception

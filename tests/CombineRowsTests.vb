@@ -52,9 +52,10 @@ Public Class CombineRowsTests
     End Sub
 
     <Fact>
-    Sub GetColumnIndexByColumnName_FindsACaptionAfterAnAttachmentColumn()
-        Combine({"Name;Anlage1;Stadt", "Anna;a.pdf;Berlin", "Bernd;b.pdf;Berlin", "Carl;c.pdf;Hamburg"}, 1, {0, 3})
-        Assert.Equal({"Stadt|Name|Anlage1|Anlage2", "Berlin|Anna, Bernd|a.pdf|b.pdf", "Hamburg|Carl|c.pdf|"}, Sheet("Serienmail_Test_neu"))
+    Sub OK_FindsAColumnAfterAnAttachmentColumn_AndOneWithAnEmptyCaption()
+        Combine({"Name;Anlage1;;Stadt", "Anna;a.pdf;1;Berlin", "Bernd;b.pdf;2;Berlin", "Carl;c.pdf;3;Hamburg"}, 2, {0, 3}, {1, 3})
+        Dim field As String = Serienmail_Excel.My.Resources.frmCombineRowsStrings.FieldName & "1"
+        Assert.Equal({"Stadt|Name|" & field & "|Anlage1|Anlage2", "Berlin|Anna, Bernd|1, 2|a.pdf|b.pdf", "Hamburg|Carl|3|c.pdf|"}, Sheet("Serienmail_Test_neu"))
     End Sub
 
     <Fact>

@@ -42,10 +42,14 @@ Public Class PdfFilesTests
                 notes.Add(OK(f))
                 app.ActiveSheet.Range("A4").Select()
                 notes.Add(OK(f))
+                app.ActiveSheet.Range("B3").Value = Nothing
+                app.ActiveSheet.Range("A3").Select()
+                notes.Add(OK(f))
             End Sub)
         Assert.Contains(String.Format(Serienmail_Excel.My.Resources.frmProtectFilesStrings.MessageCountEncryptedFile, 1), notes(0))
         Assert.Contains(String.Format(Serienmail_Excel.My.Resources.frmProtectFilesStrings.MessageCountErrorsFilesAlreadyEncrypted, 1), notes(1))
         Assert.Contains(String.Format(Serienmail_Excel.My.Resources.frmProtectFilesStrings.MessageCountMissingFiles, 1), notes(2))
+        Assert.Contains(String.Format(Serienmail_Excel.My.Resources.frmProtectFilesStrings.MessageCountErrorsMissingPasswords, 1), notes(3))
         Assert.Throws(Of PdfSharp.Pdf.IO.PdfReaderException)(Sub() PdfSharp.Pdf.IO.PdfReader.Open(P("a"), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import))
         Using doc = PdfSharp.Pdf.IO.PdfReader.Open(P("a"), "geheim1", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
             Assert.Equal(4, doc.SecurityHandler.Elements.GetInteger("/P") And (4 Or 8 Or 32 Or 2048))
@@ -84,12 +88,14 @@ Public Class PdfFilesTests
         Dim output = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         IO.Directory.CreateDirectory(output)
         Dim before = IO.Directory.GetFiles(output).Length
-        Dim notes As String = Nothing
+        Dim notes As String = Nothing, again As String = Nothing
         Modal.Run(Sub() Workbook.Ribbon().StartPrintFiles(New Workbook.RibbonControl),
             Sub(f)
                 Modal.Find(Of RadioButton)(f, "rdbSelectedCells").Checked = True
                 Modal.Find(Of CheckBox)(f, "chkNewWorksheetInvalid").Checked = True
                 notes = OK(f)
+                app.ActiveSheet.Range("A1").Select() ' the log's caption: no file, so nothing is printed
+                again = OK(f)
             End Sub)
         Dim log As New List(Of String)
         For r = 2 To 4
@@ -101,6 +107,7 @@ Public Class PdfFilesTests
         Assert.Contains(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountErrorsMissingPasswords, 1), notes)
         Assert.Contains(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountPrintedFile, 1), notes)
         Assert.DoesNotContain(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountErrorsPrintingFile, ""), notes)
+        Assert.DoesNotContain(String.Format(Serienmail_Excel.My.Resources.frmPrintFilesStrings.MessageCountErrorsMissingPasswords, ""), again)
         Dim waited = Stopwatch.StartNew()
         Do While IO.Directory.GetFiles(output).Length = before AndAlso waited.Elapsed.TotalSeconds < 60
             Threading.Thread.Sleep(200)
