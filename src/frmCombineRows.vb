@@ -921,26 +921,6 @@ Public Class frmCombineRows
     End Sub
 
     ''' <summary>
-    ''' Returns the position of the first cell in row 1 of values that equals ColumnName exactly
-    ''' (case-sensitive), or 0 when none matches. All positions of the caption row
-    ''' are searched.
-    ''' </summary>
-    Private Function GetColumnIndexByColumnName(values As Object, ColumnName As String) As Integer
-        Dim colIndex As Integer
-        Dim countColumns As Integer
-
-        countColumns = values.GetUpperBound(1)
-        For i = 1 To countColumns
-            If String.Compare(values(1, i), ColumnName) = 0 Then
-                colIndex = i
-                Exit For
-            End If
-        Next i
-        Return colIndex
-
-    End Function
-
-    ''' <summary>
     '''     Ermitteln des Vektors, der zu schreibenden Werte
     ''' </summary>
     ''' <param name="values"></param>
