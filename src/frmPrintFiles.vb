@@ -227,7 +227,7 @@ Public Class frmPrintFiles
         Const RowIndexCaption = 1
 
         'column numbers
-        Dim AttachmentColumnNumber As Integer = 0
+        Dim CountAttachmentColumns As Integer = 0
         Dim PasswordColumnNumber As Integer
 
         'letters for display.
@@ -258,9 +258,9 @@ Public Class frmPrintFiles
                         For Column = 1 To Values.Length
                             If Values(RowIndexCaption, Column) IsNot Nothing Then
                                 'Attachment
-                                If Regex.IsMatch(Values(RowIndexCaption, Column).ToString(), RegularExpression.ToString(), RegexOptions.IgnoreCase) Then
+                                If Regex.IsMatch(Values(RowIndexCaption, Column).ToString(), RegularExpression, RegexOptions.IgnoreCase) Then
                                     _AttachmentColumnNumbers.Add(Column)
-                                    AttachmentColumnNumber += 1
+                                    CountAttachmentColumns += 1
 
                                 ElseIf String.Compare(Values(RowIndexCaption, Column).ToString(), CaptionHeaderPassword, True) = 0 Then
                                     'Password

@@ -246,8 +246,8 @@ Public Class frmProtectFiles
 
         With objRestrictions
             .Add(New clsDocumentRestriction With {.Id = 0, .RestrictionName = PrintingRestrictionNotAllowed})
-            .Add(New clsDocumentRestriction With {.Id = 4, .RestrictionName = LowResolution})
-            .Add(New clsDocumentRestriction With {.Id = 2048, .RestrictionName = HighResolution})
+            .Add(New clsDocumentRestriction With {.Id = PdfPermissionsFlags.Print, .RestrictionName = LowResolution})
+            .Add(New clsDocumentRestriction With {.Id = PdfPermissionsFlags.FullQualityPrint, .RestrictionName = HighResolution})
         End With
 
         cboPrintingAllowed.ValueMember = "Id"
@@ -268,8 +268,8 @@ Public Class frmProtectFiles
 
         With objRestrictions
             .Add(New clsDocumentRestriction With {.Id = 0, .RestrictionName = ChangesRestrictionNotAllowed})
-            .Add(New clsDocumentRestriction With {.Id = 8, .RestrictionName = EditContentRestriction})
-            .Add(New clsDocumentRestriction With {.Id = 32, .RestrictionName = EditAnnotationsRestriction})
+            .Add(New clsDocumentRestriction With {.Id = PdfPermissionsFlags.EditContent, .RestrictionName = EditContentRestriction})
+            .Add(New clsDocumentRestriction With {.Id = PdfPermissionsFlags.EditAnnotations, .RestrictionName = EditAnnotationsRestriction})
         End With
 
         cboChangesAllowed.ValueMember = "Id"
@@ -283,8 +283,8 @@ Public Class frmProtectFiles
     ''' </summary>
     Private Sub CheckForColumns()
         Dim objExcel As clsExcel
-        Dim pdfFilenames As Object
-        Dim SelectedCellAdress As String
+        Dim Values As Object
+        Dim SelectedCellAddress As String
         Dim ErrorMessage As String = Nothing
         Dim CountAttachmentColumns As Integer
         Dim PasswordColumn As Integer
@@ -301,7 +301,7 @@ Public Class frmProtectFiles
         ' The placeholder text is used as a regular expression, and IsMatch finds it anywhere in
         ' the header. For example, a header made of the placeholder followed by "2" matches, while
         ' the placeholder alone does not.
-        Dim RegByte As String = _PlaceholderAttachment & _cRegExNumber
+        Dim RegularExpression As String = _PlaceholderAttachment & _cRegExNumber
 
         objExcel = New clsExcel
         Try
@@ -310,34 +310,34 @@ Public Class frmProtectFiles
                 .DefineActiveWorksheet()
 
                 If Not _IsLicensedVersion Then
-                    SelectedCellAdress = .GetAddressOfActiveCell(True)
-                    Me.rdbSelectedCells.Text &= Space(1) & SelectedCellAdress
+                    SelectedCellAddress = .GetAddressOfActiveCell(True)
+                    Me.rdbSelectedCells.Text &= Space(1) & SelectedCellAddress
                 End If
 
                 ' A1 acts as a gate. If it is empty, no header is scanned, the attachment option
                 ' stays disabled, and the user is told that A1 is empty.
-                pdfFilenames = .GetValueOfSingleCell(1, 1)
-                If pdfFilenames IsNot Nothing Then
+                Values = .GetValueOfSingleCell(1, 1)
+                If Values IsNot Nothing Then
 
-                    pdfFilenames = .GetValuesOfSingleRow(1)
+                    Values = .GetValuesOfSingleRow(1)
 
-                    If IsArray(pdfFilenames) Then
+                    If IsArray(Values) Then
 
                         _AttachmentColumnNumbers = New List(Of Integer)
 
                         ' The row values are indexed as a 1-based array with one row, so its
                         ' Length equals the number of columns. Index i is therefore the worksheet
                         ' column number.
-                        For i As Integer = 1 To pdfFilenames.Length
-                            If pdfFilenames(1, i) IsNot Nothing Then
-                                If Regex.IsMatch(pdfFilenames(1, i).ToString, RegByte.ToString, RegexOptions.IgnoreCase) Then
+                        For i As Integer = 1 To Values.Length
+                            If Values(1, i) IsNot Nothing Then
+                                If Regex.IsMatch(Values(1, i).ToString, RegularExpression, RegexOptions.IgnoreCase) Then
                                     _AttachmentColumnNumbers.Add(i)
                                     CountAttachmentColumns += 1
-                                ElseIf String.Compare(pdfFilenames(1, i).ToString, Password, True) = 0 Then
+                                ElseIf String.Compare(Values(1, i).ToString, Password, True) = 0 Then
                                     PasswordColumn = i
-                                ElseIf String.Compare(pdfFilenames(1, i).ToString, UserPassword, True) = 0 Then
+                                ElseIf String.Compare(Values(1, i).ToString, UserPassword, True) = 0 Then
                                     PasswordColumn = i
-                                ElseIf String.Compare(pdfFilenames(1, i).ToString, MasterPassword, True) = 0 Then
+                                ElseIf String.Compare(Values(1, i).ToString, MasterPassword, True) = 0 Then
                                     MasterPasswordColumn = i
                                 End If
                             End If
@@ -531,7 +531,7 @@ Public Class frmProtectFiles
     ''' they are appended here and in the helpers.
     ''' </summary>
     Private Sub ProtectFiles()
-        Dim FilepathsWasValidated As Boolean
+        Dim IsCopyMode As Boolean
 
         Dim CellsWithFilepathsAndPasswords As List(Of clsPdfFile) = Nothing
         Dim DefaultMasterPassword As String = Nothing
@@ -559,7 +559,7 @@ Public Class frmProtectFiles
 
         ' The save checkbox switches clsPdfProtection into copy mode. Copy counts are reported
         ' only in that mode.
-        FilepathsWasValidated = chkSaveBeforeEncrypting.Checked
+        IsCopyMode = chkSaveBeforeEncrypting.Checked
         Dim CreateInvalidWorksheet As Boolean = chkNewWorksheetInvalid.Checked
 
         ' Sources that were not chosen stay Nothing. The reader and encryptor receive them that
@@ -585,7 +585,7 @@ Public Class frmProtectFiles
             _sbMessage.AppendLine(String.Format(_MessageCountPdfFiles, CellsWithFilepathsAndPasswords.Count))
 
             'Encrypting the PDF files, the results of the process are stored in the form's fields
-            EncrpytPdfFiles(CellsWithFilepathsAndPasswords, FilepathsWasValidated, _SubDirectoryUnencrypted)
+            EncryptPdfFiles(CellsWithFilepathsAndPasswords, IsCopyMode, _SubDirectoryUnencrypted)
         End If
 
         'Result of process 1: PDF Filename too long
@@ -599,7 +599,7 @@ Public Class frmProtectFiles
 
         If _CountErrorsMissingPasswords > 0 Then _sbMessage.AppendLine(String.Format(_MessageCountErrorsMissingPasswords, _CountErrorsMissingPasswords))
 
-        If FilepathsWasValidated Then
+        If IsCopyMode Then
             _sbMessage.AppendLine(String.Format(_MessageCountCopiedFiles, _CountCopiedFiles))
             If _CountErrorsCopyingFile > 0 Then _sbMessage.AppendLine(String.Format(_MessageCountErrorsCopyingFile, _CountErrorsCopyingFile))
         End If
@@ -627,40 +627,40 @@ Public Class frmProtectFiles
     ''' the report even when no values are returned.
     ''' </summary>
     Private Function GetValuesFromWorksheet(DefaultMasterPassword As String, MasterPasswordColumn As String, PasswordColumn As String, RangeType As enRangeType) As List(Of clsPdfFile)
-        Dim obj As clsValuesFromWorksheet
+        Dim clsValues As clsValuesFromWorksheet
         Dim Values As List(Of clsPdfFile) = Nothing
 
         Try
-            obj = New clsValuesFromWorksheet
-            obj.IsLicensedVersion = _IsLicensedVersion
-            obj.WithPassword = True
-            obj.PasswordColumn = PasswordColumn
-            obj.DefaultMasterPassword = DefaultMasterPassword
-            obj.MasterPasswordColumn = MasterPasswordColumn
+            clsValues = New clsValuesFromWorksheet
+            clsValues.IsLicensedVersion = _IsLicensedVersion
+            clsValues.WithPassword = True
+            clsValues.PasswordColumn = PasswordColumn
+            clsValues.DefaultMasterPassword = DefaultMasterPassword
+            clsValues.MasterPasswordColumn = MasterPasswordColumn
 
             Select Case RangeType
                 Case enRangeType.SelectedRange
-                    Values = obj.GetFilenamesFromCurrentRange(_cExtensionPdf)
+                    Values = clsValues.GetFilenamesFromCurrentRange(_cExtensionPdf)
 
                 Case enRangeType.AttachmentColumns
-                    Values = obj.GetFilenamesFromAttachmentColumns(_cExtensionPdf, _AttachmentColumnNumbers)
+                    Values = clsValues.GetFilenamesFromAttachmentColumns(_cExtensionPdf, _AttachmentColumnNumbers)
             End Select
 
             ' The reader's own message is shown only when it returned no list.
-            If Values Is Nothing AndAlso Not String.IsNullOrEmpty(obj.ErrorMessage) Then
-                _sbMessage.AppendLine(obj.ErrorMessage)
+            If Values Is Nothing AndAlso Not String.IsNullOrEmpty(clsValues.ErrorMessage) Then
+                _sbMessage.AppendLine(clsValues.ErrorMessage)
             End If
 
             ' These are kept for the error worksheet. They are assigned only when reading
             ' succeeds, so after an exception they keep their earlier values.
-            _FilesNotAvailable = obj.FilesNotAvailable
-            _CountMissingFiles = obj.CountMissingFiles
+            _FilesNotAvailable = clsValues.FilesNotAvailable
+            _CountMissingFiles = clsValues.CountMissingFiles
 
-            _sbMessage.AppendLine(String.Format(_MessageCountMissingFiles, obj.CountMissingFiles))
-            _sbMessage.AppendLine(String.Format(_MessageCountEmptyCells, obj.CountEmptyCells))
-            _sbMessage.AppendLine(String.Format(_MessageCountExcludedCells, obj.CountExcludedCells))
+            _sbMessage.AppendLine(String.Format(_MessageCountMissingFiles, clsValues.CountMissingFiles))
+            _sbMessage.AppendLine(String.Format(_MessageCountEmptyCells, clsValues.CountEmptyCells))
+            _sbMessage.AppendLine(String.Format(_MessageCountExcludedCells, clsValues.CountExcludedCells))
 
-            obj = Nothing
+            clsValues = Nothing
         Catch ex As Exception
             ' On an exception, Values stays Nothing, so ProtectFiles skips encryption.
             _sbMessage.AppendLine(ex.Message)
@@ -674,7 +674,7 @@ Public Class frmProtectFiles
     ''' object's counters and failure lists into the form fields that ProtectFiles and
     ''' GetLoggingRecords read.
     ''' </summary>
-    Private Function EncrpytPdfFiles(FilenamesAndPasswords As List(Of clsPdfFile), IsCopyMode As Boolean, SubDirectoryUnencrypted As String) As Boolean
+    Private Function EncryptPdfFiles(FilenamesAndPasswords As List(Of clsPdfFile), IsCopyMode As Boolean, SubDirectoryUnencrypted As String) As Boolean
         Dim Result As Boolean
         Dim IsPasswordMandatory As Boolean
         Dim IsMasterPasswordMandatory As Boolean
@@ -732,17 +732,17 @@ Public Class frmProtectFiles
         If Me.rdbNoMasterPassword.Checked = False Then
             ' The high-resolution choice also includes the low-resolution bit, so 2048 becomes
             ' 2052.
-            If CInt(Me.cboPrintingAllowed.SelectedValue) = 2048 Then
+            If CInt(Me.cboPrintingAllowed.SelectedValue) = PdfPermissionsFlags.FullQualityPrint Then
                 'Low and high resolution
-                PermissionsValue = 4 + 2048
+                PermissionsValue = PdfPermissionsFlags.Print + PdfPermissionsFlags.FullQualityPrint
             Else
                 PermissionsValue = CInt(Me.cboPrintingAllowed.SelectedValue)
             End If
 
             PermissionsValue += CInt(Me.cboChangesAllowed.SelectedValue)
 
-            If Me.chkCopyContent.Checked Then PermissionsValue += 16
-            If Me.chkAccessibilityCopyContent.Checked Then PermissionsValue += 512
+            If Me.chkCopyContent.Checked Then PermissionsValue += PdfPermissionsFlags.CopyContent
+            If Me.chkAccessibilityCopyContent.Checked Then PermissionsValue += PdfPermissionsFlags.AccessibilityCopyContent
 
         End If
 
@@ -866,11 +866,11 @@ Public Class frmProtectFiles
         Dim MessageErrorFileErrorPassword As String = My.Resources.frmProtectFilesStrings.MessageErrorFileErrorPassword
 
         Select Case ErrorNumber
-            Case 1
+            Case clsPdfFileError.enErrorNumber.NoPassword
                 ErrorMessage = MessageErrorFileNoPassword
-            Case 2
+            Case clsPdfFileError.enErrorNumber.NoMasterPassword
                 ErrorMessage = MessageErrorFileNoMasterPassword
-            Case 3
+            Case clsPdfFileError.enErrorNumber.IdenticalPasswords
                 ErrorMessage = MessageErrorFileIdenticalPasswords
             Case Else
                 ErrorMessage = MessageErrorFileErrorPassword

@@ -2,7 +2,7 @@
 ' PdfSecurity only holds the settings; PdfLoadedDocument reads them from and writes them to
 ' PDFsharp. Key size and algorithm have only the members the add-in names (AES-256 is what
 ' PDFsharp's SetEncryptionToV5 writes); the permission flags are the PDF spec's bits of the /P
-' entry, which frmProtectFiles sums as plain numbers (4, 8, 16, 32, 512, 2048).
+' entry, which frmProtectFiles sums.
 Namespace Syncfusion.Pdf.Security
 
     Public Enum PdfEncryptionKeySize
