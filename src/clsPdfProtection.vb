@@ -234,14 +234,14 @@ Public Class clsPdfProtection
     Private Function CheckPasswords(PdfFile As clsPdfFile) As Integer
         'to prevent passwords with blanks
         Dim ErrorCode As Integer
-        If _IsPasswordMandatory AndAlso String.IsNullOrEmpty(PdfFile.Password) Then ErrorCode = 1
-        If CBool(_IsMasterPasswordMandatory) AndAlso String.IsNullOrEmpty(PdfFile.MasterPassword) Then ErrorCode = 2
+        If _IsPasswordMandatory AndAlso String.IsNullOrEmpty(PdfFile.Password) Then ErrorCode = clsPdfFileError.enErrorNumber.NoPassword
+        If CBool(_IsMasterPasswordMandatory) AndAlso String.IsNullOrEmpty(PdfFile.MasterPassword) Then ErrorCode = clsPdfFileError.enErrorNumber.NoMasterPassword
         If ErrorCode = 0 Then
             ' Equality is tested only when both passwords are mandatory; if only one flag is set,
             ' identical passwords pass.
             If _IsPasswordMandatory And CBool(_IsMasterPasswordMandatory) Then
                 'Adobe does not accept same passwords
-                If String.Compare(PdfFile.Password, PdfFile.MasterPassword, True) = 0 Then ErrorCode = 3
+                If String.Compare(PdfFile.Password, PdfFile.MasterPassword, True) = 0 Then ErrorCode = clsPdfFileError.enErrorNumber.IdenticalPasswords
             End If
         End If
 
@@ -265,7 +265,7 @@ Public Class clsPdfProtection
                     Dim pdfSecurity As PdfSecurity = pdfDoc.Security
                     ' Clearing the permissions and both passwords before saving removes the
                     ' protection from the written copy.
-                    pdfSecurity.Permissions = CType(0, PdfPermissionsFlags)
+                    pdfSecurity.Permissions = PdfPermissionsFlags.Default
                     pdfSecurity.OwnerPassword = String.Empty
                     pdfSecurity.UserPassword = String.Empty
                     'Save the document.
@@ -315,7 +315,7 @@ Public Class clsPdfProtection
                         loadDocument = False
                         _FilesWithPasswordErrors.Add( _
                                          New clsPdfFileError() With {.PdfFilename = objPdfFileWithPassword.Filename,
-                                                           .ErrorNumber = 1})
+                                                           .ErrorNumber = clsPdfFileError.enErrorNumber.NoPassword})
                         _CountErrorsFilePassword += 1
                     End If
                 End If
@@ -340,7 +340,7 @@ Public Class clsPdfProtection
                                 _CountFilesPrintingNotAllowed += 1
                                 _FilesPrintingNotAllowed.Add( _
                                          New clsPdfFileError() With {.PdfFilename = objPdfFileWithPassword.Filename,
-                                    .ErrorNumber = 5})
+                                    .ErrorNumber = clsPdfFileError.enErrorNumber.EditingRestriction})
                             End If
                         End If
                     End If
@@ -367,11 +367,11 @@ Public Class clsPdfProtection
                 Select Case ex.HResult
                     Case -2147467261 'If Cancel is pressed
                         _FilesWithPasswordErrors.Add(New clsPdfFileError() With {.PdfFilename = objPdfFileWithPassword.Filename,
-                                                                                  .ErrorNumber = 1})
+                                                                                  .ErrorNumber = clsPdfFileError.enErrorNumber.NoPassword})
                         _CountErrorsFilePassword += 1
                     Case -2146233088 'Password already set
                         _FilesWithPasswordErrors.Add(New clsPdfFileError() With {.PdfFilename = objPdfFileWithPassword.Filename,
-                                                                                  .ErrorNumber = 4})
+                                                                                  .ErrorNumber = clsPdfFileError.enErrorNumber.InvalidPassword})
                         _CountErrorsFilePassword += 1
                     Case Else
                         _FilesNotPrinted.Add(objPdfFileWithPassword.Filename)
@@ -411,7 +411,7 @@ Public Class clsPdfProtection
                 Select Case ex.HResult
                     Case -2147467261 'If Cancel is pressed
                         _FilesWithPasswordErrors.Add(New clsPdfFileError() With {.PdfFilename = objPdfFileWithPassword.Filename,
-                                                                                  .ErrorNumber = 1})
+                                                                                  .ErrorNumber = clsPdfFileError.enErrorNumber.NoPassword})
                         _CountErrorsFilePassword += 1
                     Case Else
                         _FilesNotOpened.Add(objPdfFileWithPassword.Filename)

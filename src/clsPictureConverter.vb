@@ -16,7 +16,7 @@ Friend Class clsPictureConverter
     End Function
 
     Public Shared Function PictureDispToImage(ByVal picture As stdole.IPictureDisp) As System.Drawing.Image
-        Return CType(AxHost.GetPictureFromIPicture(picture), System.Drawing.Image)
+        Return AxHost.GetPictureFromIPicture(picture)
     End Function
 
 End Class

@@ -83,10 +83,10 @@ Public Class frmGeneratePasswords
                     ' A one-row range comes back as a 2-D array indexed (1, column). Its Length
                     ' then equals the column count, so the loop visits every header cell.
                     If IsArray(ValuesRow1) Then
-                        For ColumnCount As Integer = 1 To ValuesRow1.Length
-                            If ValuesRow1(1, ColumnCount) IsNot Nothing Then
-                                If String.Compare(ValuesRow1(1, ColumnCount).ToString, Password, True) = 0 Then
-                                    ColumnNumber = ColumnCount
+                        For ColumnIndex As Integer = 1 To ValuesRow1.Length
+                            If ValuesRow1(1, ColumnIndex) IsNot Nothing Then
+                                If String.Compare(ValuesRow1(1, ColumnIndex).ToString, Password, True) = 0 Then
+                                    ColumnNumber = ColumnIndex
                                 End If
                             End If
                         Next
@@ -148,8 +148,7 @@ Public Class frmGeneratePasswords
 
     Private Function GeneratePasswords() As Boolean
         Dim Check As Boolean = True
-        Dim PasswordColumnNumber As String
-        Dim PasswordColumnName As String
+        Dim PasswordColumnLetter As String
         Dim Message As String = Nothing
         Dim CountRows As Integer
         Dim Passwords As List(Of String)
@@ -158,13 +157,12 @@ Public Class frmGeneratePasswords
 
         _sbMessage = New StringBuilder()
         tboNotes.Text = Nothing
-        PasswordColumnNumber = tboPasswordColumn.Text
+        PasswordColumnLetter = tboPasswordColumn.Text
         ' The NumericUpDown limits the length to 7 through 15, so the Decimal-to-Integer
         ' conversion cannot overflow.
         CountCharacters = nudNumberOfCharacters.Value
 
         Try
-            Dim StartCell As String = tboPasswordColumn.Text & _cRow2
             Dim Excel As clsExcel
 
             Excel = New clsExcel()
@@ -173,10 +171,10 @@ Public Class frmGeneratePasswords
             ' One row is subtracted for the header. A current region ending at row 11 gives 10
             ' passwords, written from C2 down to C11 when the column is C.
             CountRows = Excel.GetLastRowNumberOfCurrentRegion() - 1
-            PasswordColumnName = PasswordColumnNumber & _cRow2
+            Dim StartCell As String = PasswordColumnLetter & _cRow2
             Passwords = GetPasswords(CountRows, CountCharacters)
             PasswordValues = Me.GetValuesFromPasswords(Passwords)
-            Excel.WriteValuesInOneColumn(PasswordValues, CountRows, PasswordColumnName)
+            Excel.WriteValuesInOneColumn(PasswordValues, CountRows, StartCell)
 
         Catch ex As Exception
             Check = False
@@ -188,7 +186,7 @@ Public Class frmGeneratePasswords
         Return Check
     End Function
 
-    Private Function GetPasswords(CountPasswords As String, CountCharacters As Integer) As List(Of String)
+    Private Function GetPasswords(CountPasswords As Integer, CountCharacters As Integer) As List(Of String)
         Dim Pass = New clsPassword With {
                 .CountPasswords = CountPasswords,
                 .PasswordLength = CountCharacters
@@ -206,8 +204,8 @@ Public Class frmGeneratePasswords
 
         PasswordValues = New Object(Passwords.Count - 1, 0) {}
 
-        For PasswordCount = 0 To Passwords.Count - 1
-            PasswordValues(PasswordCount, 0) = Passwords(PasswordCount)
+        For PasswordIndex = 0 To Passwords.Count - 1
+            PasswordValues(PasswordIndex, 0) = Passwords(PasswordIndex)
         Next
 
         Return PasswordValues

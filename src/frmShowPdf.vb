@@ -45,13 +45,13 @@ Public Class frmShowPdf
         ' The compare ignores case, so only German or Spanish switch the thread to that neutral
         ' culture and point the LocalizationManager at this assembly's resources; any other
         ' language leaves both untouched.
-        If [String].Compare(lang, "de", True) = 0 Then
+        If String.Compare(lang, "de", True) = 0 Then
             Thread.CurrentThread.CurrentUICulture = New CultureInfo("de")
             'Set LocalizationManager for German Culture.
             LocalizationManager.SetResources(GetType(frmShowPdf).Assembly, "Serienmail_Excel")
         Else
 
-            If [String].Compare(lang, "es", True) = 0 Then
+            If String.Compare(lang, "es", True) = 0 Then
                 Thread.CurrentThread.CurrentUICulture = New CultureInfo("es")
                 'Set LocalizationManager for Spanish Culture.
                 LocalizationManager.SetResources(GetType(frmShowPdf).Assembly, "Serienmail_Excel")

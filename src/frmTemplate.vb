@@ -2,7 +2,7 @@ Imports Microsoft.Office.Tools.Excel
 Public Class frmTemplate
     Private Const _cApplication As String = "Serienmail"
 
-    Private Sub frmCheckEmail_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmTemplate_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
 
             ' The notes box is read-only and multiline, so this fixed text is all it shows; any
