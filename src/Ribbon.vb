@@ -18,7 +18,7 @@ Public Class Ribbon
     ''' Ribbon handle stored by Ribbon_Load; it stays Nothing until Office calls that method, which
     ''' is why RefreshTab tests it first.
     ''' </summary>
-    Private f As IRibbonUI
+    Private _RibbonUI As IRibbonUI
     ''' <summary>
     ''' The plain label is used for any state except a valid licence with edition type 1; the
     ''' licensed name below is also used in the licence e-mail subject.
@@ -82,14 +82,14 @@ Public Class Ribbon
     ''' later.
     ''' </summary>
     Public Sub Ribbon_Load(ByVal ribbonUI As IRibbonUI)
-        f = ribbonUI
+        _RibbonUI = ribbonUI
     End Sub
     ''' <summary>
     ''' Makes Office query the callbacks of tabSerienmail again, such as its label. Before
     ''' Ribbon_Load has run, this does nothing.
     ''' </summary>
     Public Sub RefreshTab()
-        If f IsNot Nothing Then f.InvalidateControl("tabSerienmail")
+        If _RibbonUI IsNot Nothing Then _RibbonUI.InvalidateControl("tabSerienmail")
     End Sub
 
 #End Region

@@ -526,16 +526,16 @@ Public Class clsExcel
     ''' </summary>
     Public Function GetFilenamesFromCurrentRange(Extension As String) As List(Of clsPdfFile)
         Dim Returnvalue As List(Of clsPdfFile) = Nothing
-        Dim Filename As String = Nothing
-        Dim Password As String = Nothing
+        Dim FilePassword As String = Nothing
+        Dim MasterPassword As String = Nothing
         If _CurrentRange IsNot Nothing Then
             ' For Each over a multi-column range goes across each row in turn, so the list keeps
             ' the reading order of the sheet.
             For Each cell As Excel.Range In _CurrentRange
                 ' Both variables are reset for each cell so that a password from an earlier row
                 ' cannot carry over.
-                Filename = Nothing
-                Password = Nothing
+                FilePassword = Nothing
+                MasterPassword = Nothing
                 With cell
                     If Not .Value Is Nothing Then
                         If Not IsNumeric(.Value) Then
@@ -550,20 +550,19 @@ Public Class clsExcel
                                             ' then the row's master-password column, otherwise
                                             ' Nothing.
                                             If Not String.IsNullOrEmpty(_DefaultMasterPassword) Then
-                                                Password = _DefaultMasterPassword
+                                                MasterPassword = _DefaultMasterPassword
                                             ElseIf _ColumnNumberMasterPassword > 0 Then
-                                                Password = CType(_ws.Cells(cell.Row, _ColumnNumberMasterPassword).Value, String)
+                                                MasterPassword = CType(_ws.Cells(cell.Row, _ColumnNumberMasterPassword).Value, String)
                                             End If
 
                                             If _ColumnNumberPassword > 0 Then
-                                                ' Despite the variable name, this holds the per-file
-                                                ' password read from the password column of the same
-                                                ' row, and it is stored as Password below.
-                                                Filename = CType(_ws.Cells(cell.Row, _ColumnNumberPassword).Value, String)
+                                                ' The per-file password, read from the password column
+                                                ' of the same row.
+                                                FilePassword = CType(_ws.Cells(cell.Row, _ColumnNumberPassword).Value, String)
                                             End If
                                             ' Filename stores the trimmed text that the checks above
                                             ' used.
-                                            Returnvalue.Add(New clsPdfFile() With {.Filename = cell.Value.ToString.Trim, .Password = Filename, .MasterPassword = Password})
+                                            Returnvalue.Add(New clsPdfFile() With {.Filename = cell.Value.ToString.Trim, .Password = FilePassword, .MasterPassword = MasterPassword})
                                         Else
                                             Returnvalue.Add(New clsPdfFile() With {.Filename = cell.Value.ToString.Trim, .Password = Nothing, .MasterPassword = Nothing})
                                         End If
@@ -685,10 +684,10 @@ Public Class clsExcel
     ''' The unsaved function result is filled field by field and returned implicitly at End
     ''' Function.
     ''' </summary>
-    Public Function GetCountRowsColumnsOfCurrentRange() As (CountrRows As Integer, CountColumns As Integer)
+    Public Function GetCountRowsColumnsOfCurrentRange() As (CountRows As Integer, CountColumns As Integer)
         If _CurrentRange IsNot Nothing Then
             Try
-                GetCountRowsColumnsOfCurrentRange.CountrRows = _CurrentRange.Rows.Count
+                GetCountRowsColumnsOfCurrentRange.CountRows = _CurrentRange.Rows.Count
                 GetCountRowsColumnsOfCurrentRange.CountColumns = _CurrentRange.Columns.Count
             Catch ex As Exception
                 Throw
@@ -783,9 +782,9 @@ Public Class clsExcel
     ''' <summary>
     ''' Excel's ColorIndex is an index into the workbook palette, not an RGB value.
     ''' </summary>
-    Public Sub SetInteriorColorForCell(RowNumber As Integer, ColumnNumber As Integer, ColorIndexNnummer As Integer)
+    Public Sub SetInteriorColorForCell(RowNumber As Integer, ColumnNumber As Integer, ColorIndexNumber As Integer)
         If _ws IsNot Nothing Then
-            CType(_ws.Cells(RowNumber, ColumnNumber), Excel.Range).Interior.ColorIndex = ColorIndexNnummer
+            CType(_ws.Cells(RowNumber, ColumnNumber), Excel.Range).Interior.ColorIndex = ColorIndexNumber
         Else
             Throw New Exception(_MessageNoWorksheet)
         End If
@@ -795,13 +794,13 @@ Public Class clsExcel
     ''' Find matches the whole cell, ignoring case, on formulas rather than displayed values, and
     ''' colors only the first match; no match leaves the range unchanged.
     ''' </summary>
-    Public Sub SetInteriorColorForRangeByMatch(FromRowNumber As Integer, FromColumnNumber As Integer, ToRowNumber As Integer, ToColumnNumber As Integer, Match As String, ColorIndexNnummer As Integer)
+    Public Sub SetInteriorColorForRangeByMatch(FromRowNumber As Integer, FromColumnNumber As Integer, ToRowNumber As Integer, ToColumnNumber As Integer, Match As String, ColorIndexNumber As Integer)
         If _ws IsNot Nothing Then
             Dim rangefound As Excel.Range
             Try
                 rangefound = _ws.Range(_ws.Cells(FromRowNumber, FromColumnNumber), _ws.Cells(ToRowNumber, ToColumnNumber)).Find(What:=Match, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
                 If rangefound IsNot Nothing Then
-                    rangefound.Interior.ColorIndex = ColorIndexNnummer
+                    rangefound.Interior.ColorIndex = ColorIndexNumber
                 End If
             Catch ex As Exception
                 Throw
@@ -811,9 +810,9 @@ Public Class clsExcel
         End If
     End Sub
 
-    Public Sub SetTextColorForCell(RowNumber As Integer, ColumnNumber As Integer, ColorIndexNnummer As Integer)
+    Public Sub SetTextColorForCell(RowNumber As Integer, ColumnNumber As Integer, ColorIndexNumber As Integer)
         If _ws IsNot Nothing Then
-            CType(_ws.Cells(RowNumber, ColumnNumber), Excel.Range).Font.ColorIndex = ColorIndexNnummer
+            CType(_ws.Cells(RowNumber, ColumnNumber), Excel.Range).Font.ColorIndex = ColorIndexNumber
         Else
             Throw New Exception(_MessageNoWorksheet)
         End If
