@@ -212,7 +212,7 @@ Public Class frmCheckCaptions
     Private Sub CheckCaptionsRow()
 
         Dim Message As String = Nothing
-        Dim MessagTemplateEmptyCell As String = My.Resources.frmCheckCaptionsStrings.MessageEmptyCell
+        Dim MessageTemplateEmptyCell As String = My.Resources.frmCheckCaptionsStrings.MessageEmptyCell
 
         ' Only cell A1 is examined, not the first filled row. If A1 is empty, tboZeile keeps its
         ' designer value and only the hint is set.
@@ -235,7 +235,7 @@ Public Class frmCheckCaptions
 
                 Else
                     '*** Prüfung auf A1
-                    Message = String.Format(MessagTemplateEmptyCell, "A1")
+                    Message = String.Format(MessageTemplateEmptyCell, "A1")
                 End If
 
                 ' When A1 has a value, Message is still Nothing, so this clears the hint box and
@@ -260,13 +260,13 @@ Public Class frmCheckCaptions
 
         Dim lastcolumn As Integer
         Dim MessageHeaderName As String = Nothing
-        Dim ExcelRange As Object
+        Dim RangeValues As Object
         Dim Caption As String
         Dim CountCaptionNull As Integer
         Dim VersionApplication As Integer
         Dim NamedRange As String = My.Resources.frmCheckCaptionsStrings.CaptionNamedRange
         Dim Message As String
-        Dim MessagTemplateEmptyRow As String = My.Resources.frmCheckCaptionsStrings.MessageNoCellsWithHeadings
+        Dim MessageTemplateEmptyRow As String = My.Resources.frmCheckCaptionsStrings.MessageNoCellsWithHeadings
 
         ' Everything is reset here before reading the sheet, because CheckSingleCaption and
         ' GetMessage work only on these fields.
@@ -323,38 +323,38 @@ Public Class frmCheckCaptions
 
                     '*** Werte der Überschrift holen *************
 
-                    ExcelRange = .GetValuesOfRange(Row, 1, Row, lastcolumn)
+                    RangeValues = .GetValuesOfRange(Row, 1, Row, lastcolumn)
 
                     ' A single-cell range comes back as a plain String and a wider range as an
                     ' array. In the String branch only CheckSingleCaption runs, so _CountCaptions
                     ' stays 0 and no duplicate check is done.
-                    If ExcelRange IsNot Nothing Then
+                    If RangeValues IsNot Nothing Then
 
                         '*** Nur eine einzige Spalte wurde ausgewählt.
-                        If TypeOf ExcelRange Is String Then
+                        If TypeOf RangeValues Is String Then
 
-                            Caption = ExcelRange.ToString
+                            Caption = RangeValues.ToString
                             CheckSingleCaption(1, Caption, VersionApplication)
 
                         Else
 
                             '*** Es ist ein Array
-                            If IsArray(ExcelRange) Then
+                            If IsArray(RangeValues) Then
 
                                 '*** Anzahl Captions
-                                _CountCaptions = ExcelRange.length
+                                _CountCaptions = RangeValues.length
 
                                 ' The array is 1-based with one row, so Length equals the column
                                 ' count. For example, with A1:C1 the array is 1×3 and index runs 1
                                 ' to 3.
-                                For index As Integer = 1 To ExcelRange.Length
+                                For index As Integer = 1 To RangeValues.Length
 
                                     '*** Hat das Feld in der Überschrift einen Wert?
-                                    If ExcelRange(1, index) IsNot Nothing Then
+                                    If RangeValues(1, index) IsNot Nothing Then
 
                                         ' Empty cells are skipped before this point, so they never
                                         ' reach CheckSingleCaption or the duplicate dictionaries.
-                                        Caption = ExcelRange(1, index).ToString
+                                        Caption = RangeValues(1, index).ToString
 
                                         '*** Caption überprüfen
                                         CheckSingleCaption(index, Caption, VersionApplication)
@@ -394,13 +394,13 @@ Public Class frmCheckCaptions
 
                     Else
 
-                        Message = MessageHeaderName + Environment.NewLine + MessagTemplateEmptyRow
+                        Message = MessageHeaderName + Environment.NewLine + MessageTemplateEmptyRow
 
                     End If
 
                 Else
 
-                    Message = MessagTemplateEmptyRow
+                    Message = MessageTemplateEmptyRow
 
 
                 End If
@@ -434,7 +434,7 @@ Public Class frmCheckCaptions
 
         Dim PatternCaption As String
         Dim regexCaption As Regex
-        Dim regex2 As Regex
+        Dim regexAttachmentCaption As Regex
         Dim RegExLink As String = My.Resources.frmCheckCaptionsStrings.RegExLink
         Dim RegExAttachment As String = My.Resources.frmCheckCaptionsStrings.RegExAttachemnt
 
@@ -454,7 +454,7 @@ Public Class frmCheckCaptions
 
         ' The attachment pattern comes from resources and is matched with default options, so it
         ' is case-sensitive, unlike the link check below.
-        regex2 = New Regex(RegExAttachment)
+        regexAttachmentCaption = New Regex(RegExAttachment)
 
         '*** keine leeren Zellen in der Überschrift?
         If Not String.IsNullOrEmpty(Caption) Then
@@ -475,7 +475,7 @@ Public Class frmCheckCaptions
 
             ' The attachment and link checks run whatever the result of the character check, so
             ' one heading can be counted as invalid and also as an attachment or a link.
-            If regex2.IsMatch(Caption) = True Then
+            If regexAttachmentCaption.IsMatch(Caption) = True Then
                 _CountCaptionsAttachment += 1
             End If
 
@@ -549,26 +549,26 @@ Public Class frmCheckCaptions
     ''' counts, the over-9-attachments warning, the invalid count with its names, and the duplicate
     ''' count with its names.
     ''' </summary>
-    Private Function GetMessage(PrevoiusMessagtext As String) As String
+    Private Function GetMessage(PreviousMessageText As String) As String
 
 
         Dim AllMessages As New StringBuilder
 
         Dim MessageMaxAttachments As String = My.Resources.frmCheckCaptionsStrings.MessageMaxAttachments
         Dim MessageMaxItems As String = My.Resources.frmCheckCaptionsStrings.MessageMaxItems
-        Dim MessageCountAttachemnt As String = My.Resources.frmCheckCaptionsStrings.MessageCountAttachments
+        Dim MessageCountAttachment As String = My.Resources.frmCheckCaptionsStrings.MessageCountAttachments
         Dim MessageCountLinkFields As String = My.Resources.frmCheckCaptionsStrings.MessageCountLinkFields
         Dim MessageCountInvalidHeadings As String = My.Resources.frmCheckCaptionsStrings.MessageCountInvalidHeadings
         Dim MessageCountDuplicateHeadings As String = My.Resources.frmCheckCaptionsStrings.MessageCountDuplicateHeadings
 
         '*** Vorherige Meldung
-        If Not String.IsNullOrEmpty(PrevoiusMessagtext) Then AllMessages.AppendLine(PrevoiusMessagtext)
+        If Not String.IsNullOrEmpty(PreviousMessageText) Then AllMessages.AppendLine(PreviousMessageText)
 
         '*** Maximale Anzahl Betreffzeilen erreicht?
         If _CountCaptions > 250 Then AllMessages.AppendLine(String.Format(MessageMaxItems, 250, _CountCaptions))
 
         '*** Anzahl Caption für Attachments
-        AllMessages.AppendLine(String.Format(MessageCountAttachemnt, _CountCaptionsAttachment))
+        AllMessages.AppendLine(String.Format(MessageCountAttachment, _CountCaptionsAttachment))
         ' For example, 260 headings trigger the limit line above, formatted with 250 and 260; the
         ' attachment and link counts are always printed, even when they are zero.
         AllMessages.AppendLine(String.Format(MessageCountLinkFields, _CountCaptionLinks))

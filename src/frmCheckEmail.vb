@@ -238,7 +238,7 @@ Public Class frmCheckEmail
     ''' </summary>
     Private Sub CheckEmailAddresses()
 
-        Dim CellRange As Object
+        Dim RangeValues As Object
         Dim Message As String = Nothing
         Dim CountEmptyCells As Integer
         Dim FirstColumnNumber As Integer
@@ -247,12 +247,12 @@ Public Class frmCheckEmail
         Dim UseRedFont As Boolean
         Dim CreateNewWorksheetInvalid As Boolean
         Dim CreateNewWorksheetDuplicates As Boolean
-        Dim InteriorColor As Boolean
+        Dim UseYellowBackground As Boolean
         Dim BlankReplacement As Boolean
         Dim SerienmailVersion As Integer
 
         ' Used as the column count of the invalid-address sheet: address and cell reference.
-        Dim RowNumberOfCaptions As Integer = 2
+        Dim CountCaptions As Integer = 2
 
         '---------------------------------------------------------------------------------------
         Dim RangeText As String = My.Resources.frmCheckEmailStrings.CaptionNamedRange
@@ -264,7 +264,7 @@ Public Class frmCheckEmail
         Dim MessageCountEmailAddressesWithSpaces As String = My.Resources.frmCheckEmailStrings.MessageCountEmailAddressesWithSpaces
         Dim MessageCountInvalidEmailAddresses As String = My.Resources.frmCheckEmailStrings.MessageCountInvalidEmailAddresses
         Dim MessageCountDuplicateEmailAddresses As String = My.Resources.frmCheckEmailStrings.MessageCountDuplicateEmailAddresses
-        Dim MessageCountNoCellslWithEmailAddresses As String = My.Resources.frmCheckEmailStrings.MessageCountNoCellslWithEmailAddresses
+        Dim MessageCountNoCellsWithEmailAddresses As String = My.Resources.frmCheckEmailStrings.MessageCountNoCellslWithEmailAddresses
 
 
         '---------------------------------------------------------------------------------------
@@ -287,7 +287,7 @@ Public Class frmCheckEmail
             UseRedFont = chkRoterText.Checked
             CreateNewWorksheetDuplicates = chkNewWorksheetDuplicates.Checked
             CreateNewWorksheetInvalid = chkNewWorksheetInvalid.Checked
-            InteriorColor = chkGelberHintergrund.Checked
+            UseYellowBackground = chkGelberHintergrund.Checked
             BlankReplacement = chkLeerzeichen.Checked
             ' When chkUeberschrift is checked the check starts at row 2, otherwise at row 1.
             If chkUeberschrift.Checked Then
@@ -316,21 +316,21 @@ Public Class frmCheckEmail
                     ' The reset runs before any marking, so the red and yellow marks set below are
                     ' not cleared by it.
                     .ResetFormatOfRange(FirstRowNumber, FirstColumnNumber, CInt(LastRowNumber), FirstColumnNumber)
-                    CellRange = .GetValuesOfRange(FirstRowNumber, FirstColumnNumber, CInt(LastRowNumber), FirstColumnNumber)
+                    RangeValues = .GetValuesOfRange(FirstRowNumber, FirstColumnNumber, CInt(LastRowNumber), FirstColumnNumber)
 
-                    If CellRange IsNot Nothing Then
+                    If RangeValues IsNot Nothing Then
                         Dim RowNumber As Integer
                         Dim CellValue As String
                         ' A single cell comes back as a String. It is checked as position 1, with
                         ' no duplicate tracking and no empty-cell count. A non-String single value
                         ' matches neither branch.
-                        If TypeOf (CellRange) Is String Then
-                            CellValue = CellRange.ToString
+                        If TypeOf (RangeValues) Is String Then
+                            CellValue = RangeValues.ToString
                             CheckSingleEmailAddress(1, CellValue, BlankReplacement, SerienmailVersion)
-                        ElseIf IsArray(CellRange) Then
-                            For RowNumber = 1 To CellRange.Length
-                                If CellRange(RowNumber, 1) IsNot Nothing Then
-                                    CellValue = CellRange(RowNumber, 1).ToString
+                        ElseIf IsArray(RangeValues) Then
+                            For RowNumber = 1 To RangeValues.Length
+                                If RangeValues(RowNumber, 1) IsNot Nothing Then
+                                    CellValue = RangeValues(RowNumber, 1).ToString
                                     CheckSingleEmailAddress(RowNumber, CellValue, BlankReplacement, SerienmailVersion)
                                     If _dictEmailAddresses.ContainsKey(CellValue) Then
                                         _CountEmailDuplicates += 1
@@ -372,7 +372,7 @@ Public Class frmCheckEmail
                     If CreateNewWorksheetInvalid AndAlso _InvalidEmailAddresses.Count > 0 Then
                         ' Builds a zero-based array with one row per invalid address and two
                         ' columns: the address and its cell reference, such as "C4".
-                        Dim DataColumnCellAddress As Object = New Object(_InvalidEmailAddresses.Count - 1, RowNumberOfCaptions - 1) {}
+                        Dim DataColumnCellAddress As Object = New Object(_InvalidEmailAddresses.Count - 1, CountCaptions - 1) {}
                         For ListIndex = 0 To _InvalidEmailAddresses.Count - 1
                             DataColumnCellAddress(ListIndex, 0) = _InvalidEmailAddresses(ListIndex)
                             If ListIndex <= _CellsWithErrors.Count Then
@@ -385,7 +385,7 @@ Public Class frmCheckEmail
                             Dim Captions() As String = {InvalidEmailAddresses, Cell}
                             .WriteCaptions(Captions)
                             .FormatCaptionsBold()
-                            .WriteValues(DataColumnCellAddress, _InvalidEmailAddresses.Count, RowNumberOfCaptions)
+                            .WriteValues(DataColumnCellAddress, _InvalidEmailAddresses.Count, CountCaptions)
                             .AutofitColumns()
                             .ActivateWorksheet()
                         Else
@@ -395,7 +395,7 @@ Public Class frmCheckEmail
                     End If
                     If _dictEmailDuplicates.Count > 0 Then
                         'Doppelte Einträge einfärben
-                        If InteriorColor Then
+                        If UseYellowBackground Then
                             ' Every cell in the range that matches a duplicate key is filled,
                             ' including its first occurrence.
                             For ListIndex = 0 To _dictEmailDuplicates.Count - 1
@@ -406,7 +406,7 @@ Public Class frmCheckEmail
                         If CreateNewWorksheetDuplicates Then
                             ' Builds a one-column array with one row per distinct duplicated
                             ' value.
-                            Dim DataDuplicates As Object = New Object(_dictEmailDuplicates.Count - 1, 1 - 1) {}
+                            Dim DataDuplicates As Object = New Object(_dictEmailDuplicates.Count - 1, 0) {}
                             For ListIndex = 0 To _dictEmailDuplicates.Count - 1
                                 DataDuplicates(ListIndex, 0) = _dictEmailDuplicates.Keys(ListIndex)
                             Next
@@ -427,7 +427,7 @@ Public Class frmCheckEmail
                                Environment.NewLine & String.Format(MessageCountInvalidEmailAddresses, _CountEmailWithErrors) & _
                                Environment.NewLine & String.Format(MessageCountDuplicateEmailAddresses, _CountEmailDuplicates)
                 Else
-                    Message = MessageCountNoCellslWithEmailAddresses
+                    Message = MessageCountNoCellsWithEmailAddresses
                 End If
             End With
 

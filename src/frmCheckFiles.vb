@@ -79,20 +79,20 @@ Public Class frmCheckFiles
     Private Sub CheckForColumns()
         Dim Excel As clsExcel
         Dim CellVals As Object
-        Dim Columns As Integer
+        Dim CountAttachmentColumns As Integer
         Dim MessageString As String
-        Dim CurrentColHeader As String
-        Dim EmptyCells As String
+        Dim RegularExpression As String
+        Dim MessageEmptyCell As String
         Dim ColHeaderAttachment As String
 
         MessageString = Nothing
-        EmptyCells = My.Resources.frmCheckFilesStrings.MessageEmptyCell
+        MessageEmptyCell = My.Resources.frmCheckFilesStrings.MessageEmptyCell
         ColHeaderAttachment = My.Resources.frmCheckFilesStrings.Attachment
 
 
         ' Regex.IsMatch is unanchored, so this pattern matches anywhere inside a header, ignoring
         ' case.
-        CurrentColHeader = _PlaceholderAttachment & _cRegExNumber
+        RegularExpression = _PlaceholderAttachment & _cRegExNumber
         Excel = New clsExcel
 
         Try
@@ -116,9 +116,9 @@ Public Class frmCheckFiles
 
                         For i As Integer = 1 To CellVals.Length
                             If CellVals(1, i) IsNot Nothing Then
-                                If Regex.IsMatch(CellVals(1, i).ToString, CurrentColHeader.ToString, RegexOptions.IgnoreCase) = True Then
+                                If Regex.IsMatch(CellVals(1, i).ToString, RegularExpression, RegexOptions.IgnoreCase) = True Then
                                     _AttachmentColumnNumbers.Add(i)
-                                    Columns += 1
+                                    CountAttachmentColumns += 1
                                 End If
                             End If
                         Next
@@ -126,10 +126,10 @@ Public Class frmCheckFiles
                     Else
 
                         If CellVals IsNot Nothing Then
-                            If Regex.IsMatch(CellVals.ToString, CurrentColHeader.ToString, RegexOptions.IgnoreCase) = True Then
+                            If Regex.IsMatch(CellVals.ToString, RegularExpression, RegexOptions.IgnoreCase) = True Then
                                 _AttachmentColumnNumbers = New List(Of Integer)
                                 _AttachmentColumnNumbers.Add(1)
-                                Columns += 1
+                                CountAttachmentColumns += 1
                             End If
                         End If
 
@@ -138,12 +138,12 @@ Public Class frmCheckFiles
                 Else
                     ' With A1 empty no header is searched, so no columns are found and the note
                     ' names the empty cell.
-                    MessageString = String.Format(EmptyCells, "A1")
+                    MessageString = String.Format(MessageEmptyCell, "A1")
                 End If
 
                 ' Without any attachment header the columns option is disabled, leaving only
                 ' selected-cells mode; with at least one header it becomes the default.
-                If Columns > 0 Then
+                If CountAttachmentColumns > 0 Then
                     rdbAttachmentColumns.Checked = True
                 Else
                     rdbAttachmentColumns.Enabled = False

@@ -49,7 +49,7 @@ Public Class frmFormulaAttachment
     ''' outside its own Try, so only a failure there or in SetDefaults reaches this handler's
     ''' message box.
     ''' </summary>
-    Private Sub frmCheckEmail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFormulaAttachment_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             'Set default values on the form
             SetDefaults()
@@ -60,7 +60,7 @@ Public Class frmFormulaAttachment
             ' Load failures appear as a warning box; the form still opens.
             MessageBox.Show(ex.Message, _cApplication, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
-    End Sub 'frmCheckEmail_Load
+    End Sub 'frmFormulaAttachment_Load
 
     ''' <summary>
     ''' Focus is set here rather than in Load because a control cannot take focus before the form is
@@ -180,7 +180,7 @@ Public Class frmFormulaAttachment
         Dim strMessage As String = Nothing
 
         'Get required columns
-        Dim strColumnOrdnerEmpty As String = My.Resources.frmFormulaAttachmentStrings.MessageEmptyCell
+        Dim strMessageEmptyCell As String = My.Resources.frmFormulaAttachmentStrings.MessageEmptyCell
         ' Header names come from the string resources, so detection matches the headers in the
         ' resource language, ignoring case.
         Dim strColumnOrdner As String = My.Resources.frmFormulaAttachmentStrings.Folder
@@ -207,18 +207,18 @@ Public Class frmFormulaAttachment
                     ' unchanged and the hint box cleared.
                     If IsArray(objData) Then
                         'Go through row one loop
-                        For intData As Integer = 1 To CType(objData.Length, Integer)
+                        For intColumn As Integer = 1 To CType(objData.Length, Integer)
                             ' Empty header cells are skipped.
-                            If Not objData(1, intData) Is Nothing Then
+                            If Not objData(1, intColumn) Is Nothing Then
                                 'Folder
-                                If String.Compare(objData(1, intData).ToString, strColumnOrdner, True) = 0 Then
+                                If String.Compare(objData(1, intColumn).ToString, strColumnOrdner, True) = 0 Then
                                     ' If a header appears more than once, the later column wins
                                     ' because each match overwrites the position.
-                                    intPositionOrdner = intData
-                                ElseIf String.Compare(objData(1, intData).ToString, strColumnDateiname, True) = 0 Then 'Filename
-                                    intPositionDateiname = intData
-                                ElseIf String.Compare(objData(1, intData).ToString, strColumnFormel, True) = 0 Then 'Formula
-                                    intPositionFormel = intData
+                                    intPositionOrdner = intColumn
+                                ElseIf String.Compare(objData(1, intColumn).ToString, strColumnDateiname, True) = 0 Then 'Filename
+                                    intPositionDateiname = intColumn
+                                ElseIf String.Compare(objData(1, intColumn).ToString, strColumnFormel, True) = 0 Then 'Formula
+                                    intPositionFormel = intColumn
                                 End If
                             End If
                         Next
@@ -239,7 +239,7 @@ Public Class frmFormulaAttachment
                     End If
                 Else
                     'Error row one is not filled
-                    strMessage = String.Format(strColumnOrdnerEmpty, "A1")
+                    strMessage = String.Format(strMessageEmptyCell, "A1")
                 End If
             End With
 
@@ -418,7 +418,7 @@ Public Class frmFormulaAttachment
             'Get last row with data in filename column
             Dim intRowCount As Integer = objExcel.GetLastRowInColumn(objExcel.GetColumnNumberFromColumnLetter(Me.tboSpalteDateiname.Text))
             'Prepare range for column with formula up to entry intRowCount
-            strRange = Me.tboSpalteFormel.Text + "2" + ":" + Me.tboSpalteFormel.Text + intRowCount.ToString()
+            strRange = Me.tboSpalteFormel.Text + _cRow2 + ":" + Me.tboSpalteFormel.Text + intRowCount.ToString()
 
             'Write formula to formula column from row 2 to the last row
             objExcel.WriteFormula(strCellFormula, strFormula, strRange)
@@ -434,55 +434,55 @@ Public Class frmFormulaAttachment
         ' =CONCATENATE(A2,IF(RIGHT(A2,1)="\","","\"),C2,IF(RIGHT(C2,LEN(".pdf"))=".pdf","",".pdf"))
         ' for folder column A, filename column C and extension .pdf. Excel decides per cell
         ' whether to add the backslash and the extension.
-        Dim strFormula As StringBuilder = New StringBuilder
+        Dim sbFormula As StringBuilder = New StringBuilder
 
         'Format: =CONCATENATE(A2;IF(RIGHT(A2;1)="\";"";"\");C2;IF(RIGHT(C2;LEN(".pdf"))=".pdf";"";".pdf"))
 
         'Concatenate with =CONCATENATE(
         'Folder column letter (e.g. "A")
         'Column of folder and separate with comma (e.g. "A,")
-        strFormula.Append(_cFunctionConcatenate & tboSpalteOrdner.Text & _cRow2 & _cComma)
+        sbFormula.Append(_cFunctionConcatenate & tboSpalteOrdner.Text & _cRow2 & _cComma)
         'Check if last character of entry in folder column is a slash or backslash to prevent adding a backslash to the directory (possibly with subdirectories) and the filename
         'Check if last character of cell for folder is a backslash and separate with comma (e.g. IF(RIGHT(A2;1)="\";"";"\"),
-        strFormula.Append(_cIfRight & tboSpalteOrdner.Text & _cRow2 & _cComma & _cBackslash.Length.ToString & _cClosingBracket & _cEqual & _cDoubleQuote & _cBackslash & _cDoubleQuote & _cComma & _cDoubleQuote & _cDoubleQuote & _cComma & _cDoubleQuote & _cBackslash & _cDoubleQuote & _cClosingBracket & _cComma)
+        sbFormula.Append(_cIfRight & tboSpalteOrdner.Text & _cRow2 & _cComma & _cBackslash.Length.ToString & _cClosingBracket & _cEqual & _cDoubleQuote & _cBackslash & _cDoubleQuote & _cComma & _cDoubleQuote & _cDoubleQuote & _cComma & _cDoubleQuote & _cBackslash & _cDoubleQuote & _cClosingBracket & _cComma)
         'Filename
         'Column of filename and separate with comma (e.g. "C2,")
-        strFormula.Append(tboSpalteDateiname.Text & _cRow2 & _cComma)
+        sbFormula.Append(tboSpalteDateiname.Text & _cRow2 & _cComma)
         'Check if last characters of cell content for filename = extension "pdf" and separate with commas (e.g. IF(RIGHT(C2;LEN(".pdf"))=".pdf";"";".pdf"))
-        strFormula.Append(_cIfRight & tboSpalteDateiname.Text & _cRow2 & _cComma & _cLen & _cDoubleQuote & tboExtension.Text & _cDoubleQuote & _cClosingBracket & _cClosingBracket & _cEqual & _cDoubleQuote & tboExtension.Text & _cDoubleQuote & _cComma & _cDoubleQuote & _cDoubleQuote & _cComma & _cDoubleQuote & tboExtension.Text & _cDoubleQuote & _cClosingBracket)
+        sbFormula.Append(_cIfRight & tboSpalteDateiname.Text & _cRow2 & _cComma & _cLen & _cDoubleQuote & tboExtension.Text & _cDoubleQuote & _cClosingBracket & _cClosingBracket & _cEqual & _cDoubleQuote & tboExtension.Text & _cDoubleQuote & _cComma & _cDoubleQuote & _cDoubleQuote & _cComma & _cDoubleQuote & tboExtension.Text & _cDoubleQuote & _cClosingBracket)
         'Closing bracket
-        strFormula.Append(_cClosingBracket)
+        sbFormula.Append(_cClosingBracket)
 
         ' Worked example: A2 = C:\Data and C2 = Inv1 give C:\Data\Inv1.pdf. A2 = C:\Data\ and C2 =
         ' Inv1.pdf give the same result, because both IF tests then add "".
-        Return strFormula.ToString
+        Return sbFormula.ToString
     End Function 'GetFormulaOrdnerAusSpalte
 
     'Create formula for default directory
     Private Function GetFormulaStandardordner() As String
         ' Unlike the column variant, the folder is a fixed text, so the trailing backslash is
         ' decided here in .NET, not by an Excel IF.
-        Dim strFormula As StringBuilder = New StringBuilder
+        Dim sbFormula As StringBuilder = New StringBuilder
 
         'Format: =CONCATENATE("c:\";E2;IF(RIGHT(E2;LEN(".pdf"))=".pdf";"";".pdf"))
 
         'Concatenate with =CONCATENATE("
-        strFormula.Append("=CONCATENATE(" & """" & tboOrdnerStandard.Text)
+        sbFormula.Append("=CONCATENATE(" & """" & tboOrdnerStandard.Text)
         'Check if last character of entry in directory is a slash or backslash to prevent adding a second backslash to the directory and the filename
         If Not tboOrdnerStandard.Text.EndsWith(_cBackslash) Then
             ' Added only when missing: C:\Data becomes C:\Data\, while C:\ stays unchanged.
-            strFormula.Append(_cBackslash)
+            sbFormula.Append(_cBackslash)
         End If
         ' Closes the quoted folder text before the filename argument.
-        strFormula.Append(_cDoubleQuote & ",")
+        sbFormula.Append(_cDoubleQuote & ",")
         'Complete formula
-        strFormula.Append(tboSpalteDateiname.Text & _cRow2 & _cComma & _cIfRight & tboSpalteDateiname.Text & _cRow2 & _cComma & _cLen & _cDoubleQuote & tboExtension.Text & _cDoubleQuote & _cClosingBracket & _cClosingBracket & _cEqual & _cDoubleQuote & tboExtension.Text & _cDoubleQuote & _cComma & _cDoubleQuote & _cDoubleQuote & _cComma & _cDoubleQuote & tboExtension.Text & _cDoubleQuote & _cClosingBracket)
+        sbFormula.Append(tboSpalteDateiname.Text & _cRow2 & _cComma & _cIfRight & tboSpalteDateiname.Text & _cRow2 & _cComma & _cLen & _cDoubleQuote & tboExtension.Text & _cDoubleQuote & _cClosingBracket & _cClosingBracket & _cEqual & _cDoubleQuote & tboExtension.Text & _cDoubleQuote & _cComma & _cDoubleQuote & _cDoubleQuote & _cComma & _cDoubleQuote & tboExtension.Text & _cDoubleQuote & _cClosingBracket)
         'Closing bracket
-        strFormula.Append(_cClosingBracket)
+        sbFormula.Append(_cClosingBracket)
 
         ' For folder C:\Data, filename column E and .pdf, the result is
         ' =CONCATENATE("C:\Data\",E2,IF(RIGHT(E2,LEN(".pdf"))=".pdf","",".pdf")).
-        Return strFormula.ToString
+        Return sbFormula.ToString
     End Function 'GetFormulaStandardordner
 
 #End Region 'Methods
