@@ -195,7 +195,7 @@ Public Class frmCombineRows
 
         Dim ActiveCellAddress As String
         Dim currentRegionRangeAddress As String
-        Dim rowCount2columnCount As (Integer, Integer)
+        Dim CountRowsColumns As (CountRows As Integer, CountColumns As Integer)
 
         Dim MessageMinRowCountMinColumnCount As String = My.Resources.frmCombineRowsStrings.MessageMinRowCountMinColumnCount
         Dim MessageCheckLicense As String = My.Resources.frmCombineRowsStrings.MessageCheckLicense
@@ -221,15 +221,14 @@ Public Class frmCombineRows
                 End If
 
                 currentRegionRangeAddress = .GetAddressOfCurrentRange
-                ' Item1 is used as row count and Item2 as column count. At least 3 rows (caption
-                ' row plus two data rows) and 2 columns (grouping column plus one more) are
-                ' required; otherwise _ColumnsForCombiningRows stays Nothing.
-                rowCount2columnCount = .GetCountRowsColumnsOfCurrentRange()
+                ' At least 3 rows (caption row plus two data rows) and 2 columns (grouping column
+                ' plus one more) are required; otherwise _ColumnsForCombiningRows stays Nothing.
+                CountRowsColumns = .GetCountRowsColumnsOfCurrentRange()
 
             End With
 
             'Weiter mit Definition der gruppierten Spalten, wenn tatsächlich Daten vorhanden sind:
-            If rowCount2columnCount.Item1 >= 3 And rowCount2columnCount.Item2 >= 2 Then
+            If CountRowsColumns.CountRows >= 3 And CountRowsColumns.CountColumns >= 2 Then
                 'es müssen mindestens 3 Zeilen und 2 Spalten für die Gruppierung vorhanden sein
 
                 'Bereich der erste Zeile  ermitteln:
@@ -283,7 +282,7 @@ Public Class frmCombineRows
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function GetColumnNames(SelecedRange As Microsoft.Office.Interop.Excel.Range) As List(Of ColumnsForCombiningRowsModel)
+    Private Function GetColumnNames(FirstRowRange As Microsoft.Office.Interop.Excel.Range) As List(Of ColumnsForCombiningRowsModel)
         ' Running number for generated names of empty header cells. It counts only those cells, so
         ' the third empty header becomes FieldName & "3" wherever it stands.
         Dim IndexColumnNumerator As Integer
@@ -306,7 +305,7 @@ Public Class frmCombineRows
         ' built.
         RegularExpressionAttachment = New Regex(RegExAttachment)
 
-        For Each xlCell As Microsoft.Office.Interop.Excel.Range In SelecedRange.Cells
+        For Each xlCell As Microsoft.Office.Interop.Excel.Range In FirstRowRange.Cells
             'In der ersten Zeile sind die Captions abgebildet
 
             'Index der Spaltenüberschriften
@@ -483,9 +482,7 @@ Public Class frmCombineRows
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub FillCombobox()
-        Dim cbo As ComboBox
-        cbo = cboColumnCaption
-        With cbo
+        With cboColumnCaption
             'DisplayMember und ValueMember müssen vor der DataSource gesetzt werden, sonst
             '   treten komische Ergebnisse mit vielen Datensätzen auf (Felder sind dann falsch
             '   gefüllt).
@@ -559,13 +556,13 @@ Public Class frmCombineRows
     Private Function CheckColumnNameIdenticalValues() As (String, Boolean)
         Dim result As Boolean
 
-        Dim columnname As ColumnsForCombiningRowsModel = CType(cboColumnCaption.SelectedItem, ColumnsForCombiningRowsModel)
+        Dim selectedColumn As ColumnsForCombiningRowsModel = CType(cboColumnCaption.SelectedItem, ColumnsForCombiningRowsModel)
 
-        If Not columnname.AllValuesOfGroup AndAlso Not columnname.OnlyFirstValueOfGroup Then
+        If Not selectedColumn.AllValuesOfGroup AndAlso Not selectedColumn.OnlyFirstValueOfGroup Then
             result = True
         End If
 
-        Return (columnname.ColumnName, result)
+        Return (selectedColumn.ColumnName, result)
 
     End Function
 
@@ -574,9 +571,9 @@ Public Class frmCombineRows
     ''' it needs a selection to be present.
     ''' </summary>
     Private Function GetColumnNameIdenticalValues() As String
-        Dim columnname As ColumnsForCombiningRowsModel = CType(cboColumnCaption.SelectedItem, ColumnsForCombiningRowsModel)
+        Dim selectedColumn As ColumnsForCombiningRowsModel = CType(cboColumnCaption.SelectedItem, ColumnsForCombiningRowsModel)
 
-        Return columnname.ColumnName
+        Return selectedColumn.ColumnName
     End Function
 
     ''' <summary>
@@ -727,8 +724,8 @@ Public Class frmCombineRows
 
 
                     'Namen des neuen datasheets:
-                    Dim NameNewBlad As String = .GetNewWorksheetName
-                    msgTemp = String.Format(MessageNewWorksheet, NameNewBlad)
+                    Dim NameCreatedWorksheet As String = .GetNewWorksheetName
+                    msgTemp = String.Format(MessageNewWorksheet, NameCreatedWorksheet)
 
                 Else
                     'Fehler beim Erstellen des neuen worksheets:
@@ -751,17 +748,17 @@ Public Class frmCombineRows
     ''' <param name="values"></param>
     ''' <returns></returns>
     Private Function GetColumnIndexDefiningGroup(values As Object) As ColumnIndexModel
-        Dim dictEntry As New ColumnIndexModel
+        Dim columnIndexEntry As New ColumnIndexModel
         Dim columnModelSource As ColumnsForCombiningRowsModel
 
         columnModelSource = CType(cboColumnCaption.SelectedItem, ColumnsForCombiningRowsModel)
-        dictEntry.ColumnName = columnModelSource.ColumnName
+        columnIndexEntry.ColumnName = columnModelSource.ColumnName
         ' The source index is the entry's position in the header row of values. Destination 1
         ' makes the grouping value the first output column.
-        dictEntry.ColumnIndexSource = columnModelSource.Id
-        dictEntry.ColumnIndexDestination = 1
+        columnIndexEntry.ColumnIndexSource = columnModelSource.Id
+        columnIndexEntry.ColumnIndexDestination = 1
 
-        Return dictEntry
+        Return columnIndexEntry
     End Function
 
     ''' <summary>
@@ -772,7 +769,7 @@ Public Class frmCombineRows
     Private Function GetColumnIndexOnlyFirstValues(values As Object) As List(Of ColumnIndexModel)
         Dim result As New List(Of ColumnIndexModel)
 
-        Dim dictEntry As ColumnIndexModel
+        Dim columnIndexEntry As ColumnIndexModel
         Dim columnindexSource As Integer        'Spaltenindex der Source
         Dim columnType As Type
 
@@ -787,10 +784,10 @@ Public Class frmCombineRows
                 'Column-Index des Sourcefeldes ermitteln:
                 columnindexSource = CInt(row.Cells(0).Value)
 
-                dictEntry = New ColumnIndexModel With {.ColumnName = row.Cells(1).Value.ToString(),
+                columnIndexEntry = New ColumnIndexModel With {.ColumnName = row.Cells(1).Value.ToString(),
                                                         .ColumnIndexSource = columnindexSource,
                                                         .ColumnIndexDestination = _counterColumnIndexDestination}
-                result.Add(dictEntry)
+                result.Add(columnIndexEntry)
 
             End If
         Next row
@@ -805,7 +802,7 @@ Public Class frmCombineRows
     Private Function GetColumnIndexCombineValues(values As Object) As List(Of ColumnIndexModel)
         Dim result As New List(Of ColumnIndexModel)
 
-        Dim dictEntry As ColumnIndexModel
+        Dim columnIndexEntry As ColumnIndexModel
         Dim columnindexSource As Integer        'Spaltenindex der Source
         Dim columnType As Type
 
@@ -820,10 +817,10 @@ Public Class frmCombineRows
                 'Column-Index des Sourcefeldes ermitteln:
                 columnindexSource = CInt(row.Cells(0).Value)
 
-                dictEntry = New ColumnIndexModel With {.ColumnName = row.Cells(1).Value.ToString(),
+                columnIndexEntry = New ColumnIndexModel With {.ColumnName = row.Cells(1).Value.ToString(),
                                                         .ColumnIndexSource = columnindexSource,
                                                         .ColumnIndexDestination = _counterColumnIndexDestination}
-                result.Add(dictEntry)
+                result.Add(columnIndexEntry)
             End If
 
         Next row
@@ -882,7 +879,7 @@ Public Class frmCombineRows
     ''' separate groups.
     ''' </summary>
     Private Sub GetGroupingInformation(Values As Object, ColumnIndexGrouping As Integer)
-        Dim preCaptionValue As String = String.Empty
+        Dim previousGroupingValue As String = String.Empty
         Dim CountRowsPerGroup As Integer
 
         _CountGroups = 0
@@ -890,7 +887,7 @@ Public Class frmCombineRows
         For i As Integer = Values.GetLowerBound(0) + 1 To Values.GetUpperBound(0)
             'Vergleich des vorhergehenden mit dem aktuellen Attributwert
 
-            If String.Compare((Values(i, ColumnIndexGrouping)), preCaptionValue, True) = 0 Then
+            If String.Compare(Values(i, ColumnIndexGrouping), previousGroupingValue, True) = 0 Then
                 'aktueller Attributwert = vorhergehender Attributwert
 
                 'Anzahl Rows je Gruppe erhöhen:
@@ -916,7 +913,7 @@ Public Class frmCombineRows
             End If
 
             ' Remembers this row's value for the comparison with the next row.
-            preCaptionValue = (Values(i, ColumnIndexGrouping))
+            previousGroupingValue = Values(i, ColumnIndexGrouping)
         Next
     End Sub
 
@@ -932,12 +929,12 @@ Public Class frmCombineRows
         ' an equal value extends the current one. Column order is grouping value, first values,
         ' combined values, attachments, the same order GetCaptions produces.
         Dim result As Object
-        Dim preCaptionValue As String = String.Empty
+        Dim previousGroupingValue As String = String.Empty
         Dim indexRowOutput As Integer
         Dim indexColumnOutput As Integer
         ' Accumulators for the all-values columns of the group being built. Each holds the joined
         ' text and its output column, and is written into the array only when the group ends.
-        Dim dictListValues As List(Of CombineValueModel) = Nothing
+        Dim combineValues As List(Of CombineValueModel) = Nothing
 
         ' One row per group and one column per caption; the array is 0-based, while values is read
         ' from its own lower bounds.
@@ -946,13 +943,13 @@ Public Class frmCombineRows
         For i As Integer = values.GetLowerBound(0) + 1 To values.GetUpperBound(0)
             'Vergleich des vorhergehenden mit dem aktuellen Attributwert
 
-            If String.Compare((values(i, ColumnIndexGrouping)), preCaptionValue, True) = 0 Then
+            If String.Compare(values(i, ColumnIndexGrouping), previousGroupingValue, True) = 0 Then
                 'aktueller Attributwert = vorhergehender Attributwert
 
                 '-> Sammeln der Inhalte:
-                If dictListValues IsNot Nothing Then
+                If combineValues IsNot Nothing Then
                     'aufsummieren (kommasepariert)
-                    For Each item As CombineValueModel In dictListValues
+                    For Each item As CombineValueModel In combineValues
                         ' Each further row adds a separator even for an empty cell: the values a,
                         ' empty, c give "a, , c".
                         With item
@@ -986,8 +983,8 @@ Public Class frmCombineRows
                     ' Before a new row starts, the combined texts of the finished group are
                     ' written into the previous output row. On the first data row there is no
                     ' previous row yet, hence the guard.
-                    If dictListValues IsNot Nothing Then
-                        For Each item As CombineValueModel In dictListValues
+                    If combineValues IsNot Nothing Then
+                        For Each item As CombineValueModel In combineValues
                             result(indexRowOutput - 1, item.ColumnIndexDestination) = item.Value
                         Next item
 
@@ -1018,10 +1015,10 @@ Public Class frmCombineRows
                 If _ColumnIndexCombineValues IsNot Nothing Then
                     ' A fresh list per group. Each accumulator starts with this row's value and
                     ' keeps the output column it will be written to.
-                    dictListValues = New List(Of CombineValueModel)
+                    combineValues = New List(Of CombineValueModel)
 
                     For Each colIndexModel As ColumnIndexModel In _ColumnIndexCombineValues
-                        dictListValues.Add(
+                        combineValues.Add(
                             New CombineValueModel With {.Value = CStr(values(i, colIndexModel.ColumnIndexSource)),
                                                         .ColumnIndexSource = colIndexModel.ColumnIndexSource,
                                                         .ColumnIndexDestination = indexColumnOutput
@@ -1044,13 +1041,13 @@ Public Class frmCombineRows
 
             ' The stored value is this row's, so the title of a group keeps the spelling of its
             ' first row: "Berlin" for the rows Berlin, berlin.
-            preCaptionValue = (values(i, ColumnIndexGrouping))
+            previousGroupingValue = values(i, ColumnIndexGrouping)
         Next
 
         ' After the loop the last group is still held in the accumulators and is written here.
-        If dictListValues IsNot Nothing Then
+        If combineValues IsNot Nothing Then
             'auch die letzte Gruppe eintragen:
-            For Each item As CombineValueModel In dictListValues
+            For Each item As CombineValueModel In combineValues
                 result(indexRowOutput - 1, item.ColumnIndexDestination) = item.Value
             Next
         End If
@@ -1067,7 +1064,7 @@ Public Class frmCombineRows
     ''' </summary>
     Private Function GetCaptions() As List(Of String)
         Dim result As New List(Of String)
-        Dim _counterAttachment As Integer
+        Dim counterAttachment As Integer
 
         'Titel:
         result.Add(_ColumnIndexDefiningGroup.ColumnName)
@@ -1093,8 +1090,8 @@ Public Class frmCombineRows
             'Besser ist, sich an der Spaltenanzahl der maximal vielen Rows  je Gruppe zu richten
             For i As Integer = 1 To _CountMaxRowsPerGroup
                 For j As Integer = 1 To _ColumnIndexAttachments.Count
-                    _counterAttachment += 1
-                    result.Add(_ColumnNameAttachment & _counterAttachment.ToString)
+                    counterAttachment += 1
+                    result.Add(_ColumnNameAttachment & counterAttachment.ToString)
                 Next j
             Next i
         End If

@@ -82,7 +82,7 @@ Public Class frmFormulaSalutation
     ''' runs last so its hint or error ends up in tboHinweise. CheckForColumns reports its own
     ''' failures in tboHinweise, so only errors from the first three steps reach this message box.
     ''' </summary>
-    Private Sub frmCheckEmail_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmFormulaSalutation_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             InitializeControls()
             CheckScreenResolution()
@@ -294,8 +294,7 @@ Public Class frmFormulaSalutation
                     ' work, and for a 1 by n array Length equals n, so every column is visited.
                     ValueOfOneCell = .GetValuesOfSingleRow(1)
                     If IsArray(ValueOfOneCell) = True Then
-                        Dim i As Integer = ValueOfOneCell.Length
-                        For j As Integer = 1 To i
+                        For j As Integer = 1 To ValueOfOneCell.Length
                             ' Headers are compared ignoring case, and a header matching none of
                             ' the names is skipped. If a name appears twice, the rightmost column
                             ' wins, because later matches overwrite earlier ones.
@@ -558,7 +557,7 @@ Public Class frmFormulaSalutation
     ''' </summary>
     Private Function GetProfessor() As String
         Dim _strFormula As String = Nothing
-        If String.Compare(GetlanguageName(), "de", True) = 0 Then
+        If String.Compare(GetLanguageName(), "de", True) = 0 Then
             _strFormula = _cIf & _cTrim & tboSpalteAnrede.Text & _cRow2 & _cClosingBracket & _cEqual & _cDoubleQuote & tboAnredeMaennlichSpalte.Text & _cDoubleQuote & _cComma & _cDoubleQuote & _cProfessor & _cDoubleQuote & _cComma & _cDoubleQuote & _cProfessorin & _cDoubleQuote & _cClosingBracket
         Else
             _strFormula = _cDoubleQuote & _cProfessor & _cDoubleQuote
@@ -566,7 +565,7 @@ Public Class frmFormulaSalutation
         Return _strFormula
     End Function
 
-    Private Function GetlanguageName() As String
+    Private Function GetLanguageName() As String
         ' The choice rests on the UI culture of the current thread, not on the sheet contents.
         Return Thread.CurrentThread.CurrentUICulture.TwoLetterISOLanguageName
     End Function
@@ -635,8 +634,7 @@ Public Class frmFormulaSalutation
             End Select
 
             If _iChangedHeight > 0 Then
-                Dim s As New Size(0, _iChangedHeight)
-                Me.AutoScrollMinSize = s
+                Me.AutoScrollMinSize = New Size(0, _iChangedHeight)
             End If
         Else
             Me.AutoScroll = False
@@ -648,8 +646,8 @@ Public Class frmFormulaSalutation
     ''' so Enter or Space closes the dialog; its click handler stays the same.
     ''' </summary>
     Private Sub ChangeButtonCancel()
-        Dim _Button As String = My.Resources.frmFormulaSalutationStrings.ButtonTextClose
-        btnCancel.Text = _Button
+        Dim ButtonTextClose As String = My.Resources.frmFormulaSalutationStrings.ButtonTextClose
+        btnCancel.Text = ButtonTextClose
         btnCancel.Focus()
     End Sub
 
