@@ -663,7 +663,7 @@ Public Class frmCombineRows
 
                 'Ziel-Spalten definieren:
                 'Das Wörterbuch checkcolumn aufbauen:
-                _ColumnIndexDefiningGroup = GetColumnIndexDefiningGroup(values)
+                _ColumnIndexDefiningGroup = GetColumnIndexDefiningGroup()
 
                 ' Reset before the three column lists are built, because each of them advances
                 ' this counter; destination 1 belongs to the grouping column.
@@ -672,8 +672,8 @@ Public Class frmCombineRows
                 ' This call order fixes the output layout: first-value columns, then combined
                 ' columns, then attachment columns. GetCaptions and GetValuesToWrite use the same
                 ' order.
-                _ColumnIndexOnlyFirstValues = GetColumnIndexOnlyFirstValues(values)
-                _ColumnIndexCombineValues = GetColumnIndexCombineValues(values)
+                _ColumnIndexOnlyFirstValues = GetColumnIndexOnlyFirstValues()
+                _ColumnIndexCombineValues = GetColumnIndexCombineValues()
                 ' Attachment columns are found from the header row of values, not from the grid,
                 ' because the grid never lists them.
                 _ColumnIndexAttachments = GetColumnIndexAttachments(values)
@@ -745,15 +745,14 @@ Public Class frmCombineRows
     ''' <summary>
     '''     Ermitteln der Column-Informationen der Spalte, die die Gruppierung vornimmt.
     ''' </summary>
-    ''' <param name="values"></param>
     ''' <returns></returns>
-    Private Function GetColumnIndexDefiningGroup(values As Object) As ColumnIndexModel
+    Private Function GetColumnIndexDefiningGroup() As ColumnIndexModel
         Dim columnIndexEntry As New ColumnIndexModel
         Dim columnModelSource As ColumnsForCombiningRowsModel
 
         columnModelSource = CType(cboColumnCaption.SelectedItem, ColumnsForCombiningRowsModel)
         columnIndexEntry.ColumnName = columnModelSource.ColumnName
-        ' The source index is the entry's position in the header row of values. Destination 1
+        ' The source index is the entry's position in the header row. Destination 1
         ' makes the grouping value the first output column.
         columnIndexEntry.ColumnIndexSource = columnModelSource.Id
         columnIndexEntry.ColumnIndexDestination = 1
@@ -766,7 +765,7 @@ Public Class frmCombineRows
     ''' it the next destination after the grouping column. It must run before
     ''' GetColumnIndexCombineValues, because both advance _counterColumnIndexDestination.
     ''' </summary>
-    Private Function GetColumnIndexOnlyFirstValues(values As Object) As List(Of ColumnIndexModel)
+    Private Function GetColumnIndexOnlyFirstValues() As List(Of ColumnIndexModel)
         Dim result As New List(Of ColumnIndexModel)
 
         Dim columnIndexEntry As ColumnIndexModel
@@ -799,7 +798,7 @@ Public Class frmCombineRows
     ''' Same walk for cell 3, the all-values flag; its destinations continue after the first-value
     ''' columns.
     ''' </summary>
-    Private Function GetColumnIndexCombineValues(values As Object) As List(Of ColumnIndexModel)
+    Private Function GetColumnIndexCombineValues() As List(Of ColumnIndexModel)
         Dim result As New List(Of ColumnIndexModel)
 
         Dim columnIndexEntry As ColumnIndexModel
