@@ -296,12 +296,12 @@ Public Class clsPdfProtection
     ''' printed only when its permissions include Print; otherwise it is logged with error 5.
     ''' </summary>
     Public Sub PrintFilesWithPassword()
-        Dim pdfDocument As Syncfusion.Windows.Forms.PdfViewer.PdfDocumentView = Nothing
         _FilesNotPrinted = New List(Of String)
         _FilesWithPasswordErrors = New List(Of clsPdfFileError)
         _FilesPrintingNotAllowed = New List(Of clsPdfFileError)
 
         For Each objPdfFileWithPassword In _FilenamesWithPasswords
+            Dim pdfDocument As Syncfusion.Windows.Forms.PdfViewer.PdfDocumentView = Nothing
             Try
                 Dim loadDocument As Boolean = True
                 If IsPdfFileEncrypted(objPdfFileWithPassword.Filename) = False Then
